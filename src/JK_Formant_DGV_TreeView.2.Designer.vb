@@ -1,0 +1,57 @@
+Partial Class JK_Formant_DGV_TreeView
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents TV As System.Windows.Forms.TreeView
+    Public WithEvents Button_Expand As System.Windows.Forms.Button
+    Public WithEvents Button_Colapse As System.Windows.Forms.Button
+    Public WithEvents Button_UnCheckAll As System.Windows.Forms.Button
+    Public WithEvents Button_CheckAll As System.Windows.Forms.Button
+    Public WithEvents Button_ReverseCheckAll As System.Windows.Forms.Button
+    Public WithEvents Button_ColapseAll As System.Windows.Forms.Button
+    Public WithEvents Button_ExpandAll As System.Windows.Forms.Button
+    Public WithEvents Button_Odswiez As System.Windows.Forms.Button
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Friend WithEvents ContextMenuStrip_DGV As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents TSMI_ExpandAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_Expand As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_Colapse As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_ColapseAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSMI_Check As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_UnCheck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_Check_Reverse As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSMI_Odswiez As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSMI_ImageSize As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents TSMI_AutomatycznaWysokoscWierszy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_ImageAlign As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Label_Ladowanie_Danych As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_ZaznaczajWglab As System.Windows.Forms.CheckBox
+    Public WithEvents Button_Szukaj As System.Windows.Forms.Button
+    Friend WithEvents TSMI_Podglad_FOTO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSMI_UkryjKolumne As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_ListaDostępnychKolumn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_PokazWszystkieKolumny As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_UstawieniaDGV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSMI_AtrDok As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_AtrPoz As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_AtrTwr As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TSMI_GrupujAtrybuty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel_PrzyciskiDGVTree As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSMI_CtrlC As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Button_Drukuj As System.Windows.Forms.Button
+    Public WithEvents Button_Drukuj_Opcje As System.Windows.Forms.Button
+    Friend WithEvents CMS_DrukujOpcje As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TSMI_CieniujWiersze As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBox_RO As System.Windows.Forms.CheckBox
+End Class
