@@ -5,10 +5,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class JK_Formant_DGV_TreeView
     Inherits System.Windows.Forms.UserControl
 
-    ''' <summary>
-    ''' wParam is declared Boolean, so the -1 passed elsewhere converts to True.
-    ''' </summary>
-    Private Declare Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal wMsg As Int32, ByVal wParam As Boolean, ByVal lParam As Int32) As Int32
 
     ''' <summary>
     ''' While _Load is set, nothing is saved to the registry and rows are not resized.

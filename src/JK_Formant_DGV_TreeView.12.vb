@@ -5,16 +5,6 @@ Partial Public Class JK_Formant_DGV_TreeView
     '----------------------------------------------------------------------------------------
     '----------------------------------------------------------------------------------------
     '__________________________________________________________________
-    Private Const WM_SETREDRAW As Integer = &HB
-    ''' <summary>
-    ''' WM_SETREDRAW with wParam False stops the window from repainting, and True lets it repaint
-    ''' again. Calls must come in pairs or the grid stays frozen.
-    ''' </summary>
-    Private Declare Function SendMessage Lib "user32.dll" (
-       ByVal hWnd As IntPtr, ByVal wMsg As Int32,
-       ByVal wParam As Boolean, ByVal lParam As Int32
-       ) As Int32
-    '----------------------------------------------------------------------------------------
     '----------------------------------------------------------------------------------------
     '----------------------------------------------------------------------------------------
     Private Sub Ustawienie_Flagi(ByVal _Node As TreeNode)

@@ -9,7 +9,6 @@ Imports JK_Bibliotekax_4.Private_Sets
 Partial Public Class JK_Formant_DGV_TreeView
     Inherits UserControl
 
-    Private Const WM_SETREDRAW As Integer = &HB ' Used to enable or disable redrawing of the control.
 
     Private Sub Wypelnij_Kompletacje()
 

@@ -122,11 +122,4 @@ Partial Public Class JK_Formant_DGV_TreeView
 
     End Sub
 
-    Private Function Liczba_SQL(ByVal v As Object) As String
-        ' A comma is read as a decimal point, so "1,5" is written as 1.5. A value with both
-        ' separators, such as "1.234,5", becomes "1.234.5" and Decimal.Parse throws.
-        Dim d As Decimal = Decimal.Parse(v.ToString.Replace(",", "."), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
-        Return d.ToString(Globalization.CultureInfo.InvariantCulture)
-    End Function
-
 End Class

@@ -3,8 +3,6 @@ Imports JK_Bibliotekax_4
 Partial Public Class JK_Formant_DGV_TreeView
     Inherits System.Windows.Forms.UserControl
 
-    Private Const WM_SETREDRAW As Integer = &HB
-
     ''' <summary>
     ''' Turns a grid value into a SQL number literal. A comma is read as the decimal point, so "1,5"
     ''' becomes 1.5. Text that still won't parse is sent as a quoted string with its quotes doubled.

@@ -8,11 +8,6 @@ Imports _licz = JK_Bibliotekax_4.Module_JK_Licznik
 Partial Public Class JK_Formant_DGV_TreeView
     Inherits System.Windows.Forms.UserControl
 
-#Region "Refresh DataGridView"
-    <System.Runtime.InteropServices.DllImport("user32.dll")> _
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Boolean, ByVal lParam As Integer) As Integer
-    End Function
-#End Region
 
 #Region "Dodaj_Atr.."
     ''' <summary>

@@ -91,14 +91,14 @@ Partial Public Class JK_Formant_DGV_TreeView
         _ID_Atr_FOTO = CInt(JK_Rejestry.Rejestr_Odczytaj_DopiszJakNieMa("ID atrybutu zdjęcia", "0").ToString.Trim)
 
         '________________________________________________________________________
-        AddHandler Button_CheckAll.Click, AddressOf Button_CheckAll_Click
+        AddHandler Button_CheckAll.Click, AddressOf Button_CheckAllClick
         ' These handlers are added with AddHandler, not Handles. A second call to this method
         ' would attach them again, and each click would then run twice.
-        AddHandler Button_UnCheckAll.Click, AddressOf Button_UnCheckAll_Click
-        AddHandler Button_ReverseCheckAll.Click, AddressOf Button_ReverseCheckAll_Click
+        AddHandler Button_UnCheckAll.Click, AddressOf Button_UnCheckAllClick
+        AddHandler Button_ReverseCheckAll.Click, AddressOf Button_ReverseCheckAllClick
 
-        AddHandler Button_Expand.Click, AddressOf Button_Expand_Click
-        AddHandler Button_Colapse.Click, AddressOf Button_Colapse_Click
+        AddHandler Button_Expand.Click, AddressOf Button_ExpandClick
+        AddHandler Button_Colapse.Click, AddressOf Button_ColapseClick
 
         '________________________________________________________________________
         AddHandler DGV.CellMouseClick, AddressOf DGV_CellMouseClick
@@ -106,15 +106,15 @@ Partial Public Class JK_Formant_DGV_TreeView
         AddHandler DGV.ColumnWidthChanged, AddressOf DGV_ColumnWidthChanged
 
         '________________________________________________________________________
-        AddHandler TSMI_ImageSize.SelectedIndexChanged, AddressOf TSMI_ImageSize_SelectedIndexChanged
-        AddHandler TSMI_ExpandAll.Click, AddressOf TSMI_ExpandAll_Click
-        AddHandler TSMI_Expand.Click, AddressOf TSMI_Expand_Click
-        AddHandler TSMI_Colapse.Click, AddressOf TSMI_Colapse_Click
-        AddHandler TSMI_ColapseAll.Click, AddressOf TSMI_ColapseAll_Click
-        AddHandler TSMI_Check.Click, AddressOf TSMI_Check_Click
-        AddHandler TSMI_UnCheck.Click, AddressOf TSMI_UnCheck_Click
-        AddHandler TSMI_Check_Reverse.Click, AddressOf TSMI_ReverseCheckAll_Click
-        AddHandler TSMI_Odswiez.Click, AddressOf TSMI_Odswiez_Click
+        AddHandler TSMI_ImageSize.SelectedIndexChanged, AddressOf ComboBox_ImageSize_SelectedIndexChanged
+        AddHandler TSMI_ExpandAll.Click, AddressOf Button_ExpandAll_Click
+        AddHandler TSMI_Expand.Click, AddressOf Button_ExpandClick
+        AddHandler TSMI_Colapse.Click, AddressOf Button_ColapseClick
+        AddHandler TSMI_ColapseAll.Click, AddressOf Button_ColapseAll_Click
+        AddHandler TSMI_Check.Click, AddressOf Button_CheckAllClick
+        AddHandler TSMI_UnCheck.Click, AddressOf Button_UnCheckAllClick
+        AddHandler TSMI_Check_Reverse.Click, AddressOf Button_ReverseCheckAllClick
+        AddHandler TSMI_Odswiez.Click, AddressOf Button_Odswiez_Click
 
         '___________________________________________________________________
         TreeView_ImageList.Images.Add("FLAGA_ZIELONA", My.Resources.Resources.FLAGA_ZIELONA_32x32)

@@ -74,8 +74,6 @@ Partial Public Class JK_Formant_DGV_TreeView
     Private pStatusy_pR2_3() As String
     Private pStatusy_pR_Atr() As String
 
-    Private paperWidth As Integer
-
     Private _Current_DGV_Row As DataGridViewRow
     Private _Current_TreeNode As TreeNode
 
