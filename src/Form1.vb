@@ -13,6 +13,7 @@ Public Class Form1
         DateTimePicker2.Value = Today.AddDays(-30)
 
         JK_Formant_DGV_TreeView1.Parent_Panel_PrzyciskiDGVTree = Panel_Gora
+        JK_Formant_DGV_TreeView1.Button_Wyprodukowano_Visible = True
         JK_Formant_DGV_TreeView1.DGV_TreeView_Init(False)
         With JK_Formant_DGV_TreeView1
             Pobieranie_Zdjec = New JK_Get_Foto_from_mySQL_http(.TSMI_Zdjecia, .TSMI_Zdjecia_PobierzTeraz, .TSMI_Zdjecia_ZatrzymajPobieranie, .TSMI_Zdjecia_UruchomPobieranie, SS_Dolny, 100)
