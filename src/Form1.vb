@@ -7,13 +7,23 @@ Public Class Form1
     Private _Wczytano As Boolean = False
     Private Pobieranie_Zdjec As JK_Get_Foto_from_mySQL_http
 
+    Public Sub New()
+        InitializeComponent()
+        ' The control reads it once, when it loads.
+        JK_Formant_DGV_TreeView1.Button_Wyprodukowano_Visible = True
+    End Sub
+
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Ustaw_Tytul_Formatki("JK DRADETRO Kompletacja " & My.Application.Info.Version.ToString)
         DateTimePicker1.Value = Today
         DateTimePicker2.Value = Today.AddDays(-30)
+    End Sub
 
+    ''' <summary>
+    ''' The tree is set up once the window shows, so its loading label is seen meanwhile.
+    ''' </summary>
+    Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         JK_Formant_DGV_TreeView1.Parent_Panel_PrzyciskiDGVTree = Panel_Gora
-        JK_Formant_DGV_TreeView1.Button_Wyprodukowano_Visible = True
         JK_Formant_DGV_TreeView1.DGV_TreeView_Init(False)
         With JK_Formant_DGV_TreeView1
             Pobieranie_Zdjec = New JK_Get_Foto_from_mySQL_http(.TSMI_Zdjecia, .TSMI_Zdjecia_PobierzTeraz, .TSMI_Zdjecia_ZatrzymajPobieranie, .TSMI_Zdjecia_UruchomPobieranie, SS_Dolny, 100)

@@ -285,6 +285,8 @@ Partial Public Class JK_Formant_DGV_TreeView
                     pDataGridViewComboBoxCell_1.DropDownWidth = DGV.Columns(pDGV_Col.Index).Width * 2
                     pComboBoxCell = pDataGridViewComboBoxCell_1
                     DGV.Rows.Item(j).Cells.Item(pDGV_Col.Index) = pComboBoxCell
+                    ' Mono inserts the new cell instead of replacing the old one, which is then the next cell.
+                    If DGV.Rows.Item(j).Cells.Count > DGV.Columns.Count Then CType(DGV.Rows.Item(j).Cells, IList).RemoveAt(pDGV_Col.Index + 1)
                 End If
             Next
             pNode_0 = JK_Get_TreeNode_by_Key_FullPath(DGV.Rows(j).Cells(TV_Col_Key_Index).Value)

@@ -90,7 +90,11 @@ Public Module Pomoc
     Public Function Otworz() As Program.Form1
         Zamknij()
         Program.My.MyProject.Forms.Form1.Show()
-        Application.DoEvents()
+        Dim _Do As Date = Now.AddSeconds(60)
+        Do While Program.My.MyProject.Forms.Form1.TSL_Status.Text <> "koniec wypełniania danych."
+            If Now > _Do Then Throw New TimeoutException("Form1 nie wypełnił drzewa")
+            Application.DoEvents()
+        Loop
         Return Program.My.MyProject.Forms.Form1
     End Function
 
@@ -108,6 +112,10 @@ Public Module Pomoc
     ''' </summary>
     Public Function Wiersz(ByVal _Tekst As String) As DataGridViewRow
         Return Drzewo().DGV.Rows.Cast(Of DataGridViewRow).First(Function(w) (w.Cells("Column_TreeView").Value & "").Contains(_Tekst))
+    End Function
+
+    Public Function Wiersz(ByVal _Wezel As TreeNode) As DataGridViewRow
+        Return Drzewo().DGV.Rows.Cast(Of DataGridViewRow).First(Function(w) w.Cells("Column_TreeView_Key_CRC").Value.ToString = _Wezel.Name)
     End Function
 
     Public Function Wezel(ByVal _Tekst As String) As TreeNode

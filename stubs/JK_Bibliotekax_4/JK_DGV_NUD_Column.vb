@@ -32,7 +32,7 @@ Public Class JK_DGV_NUD_Cell
     End Property
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' The text box cell's own setup is left out: it would put a text box in place of the NumericUpDown.
         Dim _Kolumna As JK_DGV_NUD_Column = OwningColumn
         Dim _Edycja As JK_DGV_NUD_EditingControl = DataGridView.EditingControl
         _Edycja.Inicjuj(_Kolumna.Minimum, _Kolumna.Maximum, _Kolumna.DecimalPlaces, GetValue(rowIndex))
@@ -79,16 +79,20 @@ Public Class JK_DGV_NUD_EditingControl
     Public Property EditingControlValueChanged As Boolean Implements IDataGridViewEditingControl.EditingControlValueChanged
 
     ''' <summary>
-    ''' The typed text, held to the bounds.
+    ''' The typed text, held to the bounds; unchanged, the cell's own value (which code may have set
+    ''' meanwhile).
     ''' </summary>
     Public Property EditingControlFormattedValue As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
         Get
+            If Not EditingControlValueChanged AndAlso Not IsNothing(EditingControlDataGridView) Then Return EditingControlDataGridView.CurrentCell.Value & ""
             ValidateEditText()
             Return Value.ToString
         End Get
         Set(ByVal _Wartosc As Object)
+            _Inicjowanie = True
             Text = _Wartosc & ""
             ValidateEditText()
+            _Inicjowanie = False
         End Set
     End Property
 

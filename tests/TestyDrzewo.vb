@@ -1,0 +1,188 @@
+Imports Program = JK_DRADETRO_Kompletacja
+
+''' <summary>
+''' Jobs 3 to 9 and 12 to 15: the actions of the kitting tree as Form1 hosts it.
+''' </summary>
+Public Class TestyDrzewo
+
+    ''' <summary>
+    ''' A left click in the tree cell of the node's row, _X pixels from its left edge.
+    ''' </summary>
+    Private Sub Klik(ByVal _Wezel As TreeNode, ByVal _X As Integer)
+        Dim _Wiersz As DataGridViewRow = Wiersz(_Wezel)
+        Zdarzenie(Drzewo().DGV, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(0, _Wiersz.Index, _X, _Wiersz.Height \ 2, New MouseEventArgs(MouseButtons.Left, 1, _X, 0, 0)))
+    End Sub
+
+    Private Sub Wybierz(ByVal _Wezel As TreeNode)
+        Drzewo().DGV.CurrentCell = Wiersz(_Wezel).Cells(0)
+    End Sub
+
+    Private Function Widoczne(ByVal ParamArray _Wezly() As TreeNode) As Boolean()
+        Return _Wezly.Select(Function(n) Wiersz(n).Visible).ToArray
+    End Function
+
+    Private Function Status_W_Bazie(ByVal _Kolumna As String, ByVal _Wezel As TreeNode) As Object
+        Return Wartosc("SELECT " & _Kolumna & " FROM dbo.JK_DRADETRO_Kompletacja WHERE JK_DRADETRO_Kompletacja_KEY_Int = @p0", CInt(_Wezel.Name))
+    End Function
+
+    <Fact>
+    Public Sub Rozwijanie_i_zwijanie()
+        UI(Sub()
+               Otworz()
+               Dim _RO1 As TreeNode = Wezel("RO/1/2026"), _Wyrob As TreeNode = Wezel("[TZ] WYROB")
+               Dim _SklB As TreeNode = _Wyrob.Nodes(3), _RO4 As TreeNode = Wezel("RO/4/2026"), _Zestaw As TreeNode = _RO4.Nodes(0)
+               Assert.Equal({True, False}, Widoczne(_RO1, _Wyrob))
+               ' The expander sits after the 16-pixel icon.
+               Klik(_RO1, 24)
+               Assert.Equal({True, False}, Widoczne(_Wyrob, _SklB))
+               Klik(_RO1, 24)
+               Assert.Equal({False}, Widoczne(_Wyrob))
+               Wybierz(_RO4)
+               Drzewo().Button_Expand.PerformClick()
+               Assert.Equal({True, True}, Widoczne(_Zestaw, _Zestaw.Nodes(0)))
+               Drzewo().TSMI_Colapse.PerformClick()
+               Assert.Equal({False, False}, Widoczne(_Zestaw, _Zestaw.Nodes(0)))
+               Drzewo().Button_ExpandAll.PerformClick()
+               Assert.True(Drzewo().DGV.Rows.Cast(Of DataGridViewRow).All(Function(w) w.Visible))
+               Drzewo().TSMI_ColapseAll.PerformClick()
+               Assert.Equal(3, Drzewo().DGV.Rows.Cast(Of DataGridViewRow).Count(Function(w) w.Visible))
+               Drzewo().TSMI_Rozwin1Poziom.PerformClick()
+               Assert.Equal({True, False}, Widoczne(_Wyrob, _SklB))
+               Drzewo().TSMI_ColapseAll.PerformClick()
+               ' A double click in the tree column expands the row.
+               Wybierz(_RO4)
+               Zdarzenie(Drzewo().DGV, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, Wiersz(_RO4).Index, 30, 5, New MouseEventArgs(MouseButtons.Left, 2, 30, 0, 0)))
+               Assert.Equal({True, True}, Widoczne(_Zestaw, _Zestaw.Nodes(0)))
+               Zamknij()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Zaznaczanie()
+        UI(Sub()
+               Otworz()
+               Dim _RO2 As TreeNode = Wezel("RO/2/2026"), _RO4 As TreeNode = Wezel("RO/4/2026"), _Zestaw As TreeNode = _RO4.Nodes(0)
+               ' The tick box of an order follows its icon and expander (16 + 16 pixels).
+               Klik(_RO4, 40)
+               Assert.Equal({True, True, False}, {_RO4.Checked, _Zestaw.Checked, _Zestaw.Nodes(0).Checked})
+               Klik(_RO4, 40)
+               Assert.Equal({False, False}, {_RO4.Checked, _Zestaw.Checked})
+               Drzewo().CheckBox_ZaznaczajWglab.Checked = False
+               Klik(_RO4, 40)
+               Assert.Equal({True, False}, {_RO4.Checked, _Zestaw.Checked})
+               ' A red order has no tick box.
+               Klik(Wezel("RO/1/2026"), 40)
+               Assert.False(Wezel("RO/1/2026").Checked)
+               Drzewo().Button_CheckAll.PerformClick()
+               Assert.Equal({True, True, True, False}, {_RO2.Checked, _RO4.Checked, _Zestaw.Checked, _RO2.Nodes(0).Checked})
+               Drzewo().TSMI_Check_Reverse.PerformClick()
+               Assert.Equal({False, False, True}, {_RO2.Checked, _Zestaw.Checked, _RO2.Nodes(0).Checked})
+               Drzewo().Button_UnCheckAll.PerformClick()
+               Assert.DoesNotContain(Drzewo().DGV.Rows.Cast(Of DataGridViewRow), Function(w) Drzewo().TV.Nodes.Find(w.Cells("Column_TreeView_Key_CRC").Value.ToString, True)(0).Checked)
+               Zamknij()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Szukanie_po_kodzie_nazwie_EAN_i_numerze_katalogowym()
+        UI(Sub()
+               Otworz()
+               Drzewo().Button_ExpandAll.PerformClick()
+               Dim _Szukaj = Function(_Tekst As String) As String
+                                 Drzewo().TextBox_Szukaj.Text = _Tekst
+                                 Enter(Drzewo().TextBox_Szukaj)
+                                 Return Drzewo().DGV.SelectedRows(0).Cells("Column_TreeView").Value
+                             End Function
+               Assert.Equal("[TZ] WYROB", _Szukaj("wyrób z"))
+               Assert.Equal("[TP] SKL_B", _Szukaj("KAT-12"))
+               Assert.Equal("[TZ] ZESTAW", _Szukaj("5900000000013"))
+               ' The next search goes on from the found row.
+               Drzewo().DGV.CurrentCell = Drzewo().DGV.Rows(0).Cells(0)
+               Dim _Pierwszy As Integer = Wiersz(_Szukaj("skl_a")).Index
+               Drzewo().Button_Szukaj.PerformClick()
+               Assert.True(Drzewo().DGV.SelectedRows(0).Index > _Pierwszy)
+               ' Past the last match it asks whether to start again: yes finds the first one again.
+               _Szukaj("Zestaw")
+               Odpowiedz_Komunikat(1)
+               Drzewo().Button_Szukaj.PerformClick()
+               Assert.Equal("[TZ] ZESTAW", Drzewo().DGV.SelectedRows(0).Cells("Column_TreeView").Value)
+               Odpowiedz_Komunikat(2)
+               Drzewo().TextBox_Szukaj.Text = "nie ma takiego"
+               Drzewo().Button_Szukaj.PerformClick()
+               Assert.Empty(Drzewo().DGV.SelectedRows)
+               Zamknij()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Filtrowanie_i_kasowanie_filtra()
+        UI(Sub()
+               Otworz()
+               Dim _Widoczne = Function() Drzewo().DGV.Rows.Cast(Of DataGridViewRow).Where(Function(w) w.Visible).Select(Function(w) w.Cells("Column_TreeView").Value.ToString).ToArray
+               Drzewo().TextBox_Filtruj.Text = "zest"
+               Drzewo().Button_Filtruj.PerformClick()
+               Assert.Equal({"[TZ] ZESTAW"}, _Widoczne())
+               Assert.True(Drzewo()._czy_Tryb_Filtrowania)
+               Assert.False(Drzewo().Button_ExpandAll.Enabled)
+               ' An empty text matches every row: orders with RO, lines and components that are not simple with TZ.
+               Drzewo().TextBox_Filtruj.Text = ""
+               Drzewo().CheckBox_RO.Checked = True
+               Enter(Drzewo().TextBox_Filtruj)
+               Assert.Equal({"RO/1/2026", "[TZ] WYROB", "RO/2/2026", "RO/4/2026", "[TZ] ZESTAW"}, _Widoczne())
+               Drzewo().CheckBox_TZ.Checked = False
+               Drzewo().TextBox_Filtruj.Text = "klient1"
+               Drzewo().Button_Filtruj.PerformClick()
+               Assert.Equal({"RO/1/2026", "RO/2/2026", "RO/4/2026"}, _Widoczne())
+               Drzewo().Button_FiltrujKasuj.PerformClick()
+               Assert.Equal({"RO/1/2026", "RO/2/2026", "RO/4/2026"}, _Widoczne())
+               Assert.Equal({False, True, ""}, {Drzewo()._czy_Tryb_Filtrowania, Drzewo().Button_ExpandAll.Enabled, Drzewo().TextBox_Filtruj.Text})
+               Zamknij()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Status_uwagi_i_wyprodukowano_zapisane_w_bazie()
+        Dim _Klucz As Integer
+        UI(Sub()
+               Otworz()
+               Dim _RO4 As TreeNode = Wezel("RO/4/2026")
+               _Klucz = CInt(_RO4.Name)
+               ' Status chosen in the combo.
+               Drzewo().DGV.CurrentCell = Wiersz(_RO4).Cells("Column_Status")
+               Drzewo().DGV.BeginEdit(True)
+               CType(Drzewo().DGV.EditingControl, ComboBox).SelectedItem = "W kompletacji"
+               Drzewo().DGV.EndEdit()
+               Assert.Equal("W kompletacji", Status_W_Bazie("JK_DRADETRO_Kompletacja_Status", _RO4))
+               ' Remarks from a double click on Uwagi.
+               Gdy_Otwarte("JK_Form_WprowadzMemo", Sub(f)
+                                                       CType(f, JK_Bibliotekax_4.JK_Form_WprowadzMemo).TextBox.Text = "Zadzwonić do klienta"
+                                                       f.DialogResult = DialogResult.OK
+                                                   End Sub)
+               Zdarzenie(Drzewo().DGV, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(Drzewo().DGV.Columns("Column_Uwagi").Index, Wiersz(_RO4).Index, 5, 5, New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)))
+               Assert.Equal("Zadzwonić do klienta", Status_W_Bazie("JK_DRADETRO_Kompletacja_Uwagi", _RO4))
+               ' Produced count: typed in, the +1 button, the barcode reader ("^key", "^key^attribute").
+               Drzewo().DGV.CurrentCell = Wiersz(_RO4).Cells("Column_Wyprodukowano")
+               Drzewo().DGV.BeginEdit(True)
+               CType(Drzewo().DGV.EditingControl, NumericUpDown).Value = 3
+               Drzewo().DGV.EndEdit()
+               Assert.Equal(3D, CDec(Status_W_Bazie("JK_DRADETRO_Kompletacja_Wyprodukowano", _RO4)))
+               Zdarzenie(Drzewo().Button_Wyprodukowano, "OnClick", EventArgs.Empty)
+               Assert.Equal(4D, CDec(Status_W_Bazie("JK_DRADETRO_Kompletacja_Wyprodukowano", _RO4)))
+               Drzewo().TextBox_Szukaj.Text = "^" & _RO4.Name
+               Enter(Drzewo().TextBox_Szukaj)
+               Drzewo().TextBox_Szukaj.Text = "^" & _RO4.Name & "^KOLOR"
+               Enter(Drzewo().TextBox_Szukaj)
+               Assert.Equal(6D, CDec(Status_W_Bazie("JK_DRADETRO_Kompletacja_Wyprodukowano", _RO4)))
+               Assert.Equal(1L, Wartosc("SELECT count(*) FROM dbo.JK_DRADETRO_Kompletacja"))
+
+               Drzewo().Button_Odswiez.PerformClick()
+               Assert.Equal("W kompletacji", Wiersz(Wezel("RO/4/2026")).Cells("Column_Status").Value)
+               Otworz()
+               Dim _Wiersz As DataGridViewRow = Wiersz(Wezel("RO/4/2026"))
+               Assert.Equal({"W kompletacji", "Zadzwonić do klienta", "6"}, {_Wiersz.Cells("Column_Status").Value, _Wiersz.Cells("Column_Uwagi").Value, CDec(_Wiersz.Cells("Column_Wyprodukowano").Value).ToString("0")})
+               Zamknij()
+           End Sub)
+        Sql("DELETE FROM dbo.JK_DRADETRO_Kompletacja")
+    End Sub
+
+End Class
