@@ -131,6 +131,7 @@ Partial Public Class JK_Formant_DGV_TreeView
     End Sub
 
     Private Sub HScrollBar_Zdjecia_ValueChanged(sender As Object, e As EventArgs) Handles HScrollBar_Zdjecia.ValueChanged
+        If _Load Then Exit Sub
         JK_Rejestry.Rejestr_Zapisz("Ustawienie powiększenia podglądu zdjęć", HScrollBar_Zdjecia.Value.ToString, False)
         For Each _Kafelek As JK_PictureBox In FlowLayoutPanel_Zdjecia.Controls
             Ustaw_Rozmiar_Zdjecia(_Kafelek)

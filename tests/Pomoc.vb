@@ -62,6 +62,7 @@ Public Module Pomoc
     End Sub
 
     Public Sub Sql(ByVal _Polecenie As String, ParamArray _Parametry() As Object)
+        If IsNothing(Environment.GetEnvironmentVariable("JK_SQL")) Then Start()
         Using _Polaczenie As New NpgsqlConnection(Environment.GetEnvironmentVariable("JK_SQL") & ";Pooling=false")
             _Polaczenie.Open()
             Dim _Komenda As New NpgsqlCommand(_Polecenie, _Polaczenie)

@@ -185,4 +185,123 @@ Public Class TestyDrzewo
         Sql("DELETE FROM dbo.JK_DRADETRO_Kompletacja")
     End Sub
 
+    <Fact>
+    Public Sub Kolumny_ukryj_pokaz_szerokosc_i_kolejnosc_po_restarcie()
+        Try
+            UI(Sub()
+                   Otworz()
+                   Dim _DGV As DataGridView = Drzewo().DGV
+                   Dim _Ukryj = Sub(_Kolumna As String)
+                                    Zdarzenie(_DGV, "OnCellMouseEnter", New DataGridViewCellEventArgs(_DGV.Columns(_Kolumna).Index, 0))
+                                    Drzewo().TSMI_UkryjKolumne.PerformClick()
+                                End Sub
+                   _Ukryj("Column_EAN")
+                   _Ukryj("Column_NumerKat")
+                   Assert.Equal({False, False}, {_DGV.Columns("Column_EAN").Visible, _DGV.Columns("Column_NumerKat").Visible})
+                   Zdarzenie(Drzewo().ContextMenuStrip_DGV, "OnOpening", New ComponentModel.CancelEventArgs)
+                   Dim _Lista = Drzewo().TSMI_ListaDostępnychKolumn.DropDownItems.Cast(Of ToolStripItem).ToArray
+                   Assert.Equal({"EAN", "Nr katalogowy"}, _Lista.Select(Function(p) p.Text).ToArray)
+                   _Lista(0).PerformClick()
+                   Assert.Equal({True, False}, {_DGV.Columns("Column_EAN").Visible, _DGV.Columns("Column_NumerKat").Visible})
+                   Drzewo().TSMI_PokazWszystkieKolumny.PerformClick()
+                   Assert.True(_DGV.Columns("Column_NumerKat").Visible)
+                   _Ukryj("Column_Magazyn")
+                   _DGV.Columns("Column_Nazwa").Width = 222
+                   _DGV.Columns("Column_Kod").DisplayIndex = 1
+                   Dim _Kolejnosc = Function() _DGV.Columns.Cast(Of DataGridViewColumn).OrderBy(Function(k) k.DisplayIndex).Select(Function(k) k.Name).ToArray
+                   Dim _Przed As String() = _Kolejnosc()
+                   Assert.True(Array.IndexOf(_Przed, "Column_Kod") < Array.IndexOf(_Przed, "Column_Nazwa"))
+
+                   _DGV = Otworz().JK_Formant_DGV_TreeView1.DGV
+                   Assert.Equal(_Przed, _Kolejnosc())
+                   Assert.Equal(222, _DGV.Columns("Column_Nazwa").Width)
+                   Assert.Equal({False, True}, {_DGV.Columns("Column_Magazyn").Visible, _DGV.Columns("Column_EAN").Visible})
+                   Zamknij()
+               End Sub)
+        Finally
+            Ustawienia_Od_Nowa()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Opcje_widoku_zostaja_po_restarcie()
+        Try
+            UI(Sub()
+                   Otworz()
+                   Drzewo().TSMI_ImageSize.SelectedIndex = 2
+                   Assert.Equal(32, Drzewo().ImageSize)
+                   For Each _Opcja In {Drzewo().TSMI_AutomatycznaWysokoscWierszy, Drzewo().TSMI_ImageAlign, Drzewo().TSMI_CieniujWiersze, Drzewo().TSMI_Podglad_FOTO, Drzewo().TSMI_AtrDok, Drzewo().TSMI_GrupujAtrybuty}
+                       _Opcja.PerformClick()
+                   Next
+                   Otworz()
+                   Dim _D = Drzewo()
+                   Assert.Equal({32, 2}, {_D.ImageSize, _D.TSMI_ImageSize.SelectedIndex})
+                   Assert.Equal({True, True, False, True}, {_D.TSMI_AutomatycznaWysokoscWierszy.Checked, _D.ImageAlignLeft, _D.CieniujWiersze, _D.SplitContainer1.Panel2Collapsed})
+                   ' Document attributes are off; the others are one line each: "name: value".
+                   Assert.Equal({"[TZ] WYROB"}, Wezel("RO/1/2026").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+                   Assert.Equal({"Kolor: czerwony", "Materiał: bawełna"}, Wezel("[TZ] WYROB").Nodes.Cast(Of TreeNode).Take(2).Select(Function(n) n.Text).ToArray)
+                   Zamknij()
+               End Sub)
+        Finally
+            Ustawienia_Od_Nowa()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Kopiowanie_komorki_menu_i_CtrlC()
+        UI(Sub()
+               Otworz()
+               Dim _Wiersz As DataGridViewRow = Wiersz("RO/2/2026")
+               Dim _Kliknij = Sub(_Kolumna As String) Zdarzenie(Drzewo().DGV, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(Drzewo().DGV.Columns(_Kolumna).Index, _Wiersz.Index, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+               _Kliknij("Column_Nazwa")
+               Drzewo().TSMI_CtrlC.PerformClick()
+               Assert.Equal("Klient Pierwszy", Clipboard.GetText)
+               _Kliknij("Column_Kod")
+               Zdarzenie(Drzewo().DGV, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
+               Assert.Equal("KLIENT1", Clipboard.GetText)
+               Zamknij()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Podglad_zdjec_zamowienia_i_powiekszenie()
+        Dim _Folder As String = IO.Path.Combine(IO.Path.GetTempPath, "jk_zdjecia")
+        IO.Directory.CreateDirectory(IO.Path.Combine(_Folder, "501"))
+        For Each _Plik In {"1^SKL#pf.jpg", "1^SKL#pb.jpg"}
+            Using _Obraz As New Bitmap(20, 10)
+                _Obraz.Save(IO.Path.Combine(_Folder, "501", _Plik), Imaging.ImageFormat.Jpeg)
+            End Using
+        Next
+        Dim _Png As New IO.MemoryStream
+        Call New Bitmap(8, 8).Save(_Png, Imaging.ImageFormat.Png)
+        Sql("INSERT INTO cdn.DaneBinarne VALUES (1, @p0); INSERT INTO cdn.TwrAtrybuty (TwA_TwrId, TwA_DeAId, TwA_DABID) VALUES (11, 0, 1)", _Png.ToArray)
+        Try
+            UI(Sub()
+                   ' Without photo folders the row's own picture shows.
+                   Otworz()
+                   Drzewo().Button_ExpandAll.PerformClick()
+                   Drzewo().DGV.CurrentCell = Wiersz(Wezel("RO/2/2026").Nodes(0)).Cells("Column_Nazwa")
+                   Assert.Single(Drzewo().FlowLayoutPanel_Zdjecia.Controls)
+                   JK_Bibliotekax_4.Rejestr_Zapisz("Czy pokazywać zdjęcia zapisane w folderze <Tak/Nie>", "Tak")
+                   JK_Bibliotekax_4.Rejestr_Zapisz("Ścieżka do folderu zdjęć", _Folder)
+                   JK_Bibliotekax_4.Rejestr_Zapisz("Oczyszczanie numeru obcego (numer zamówienia:^nr zam.^zamówienie id^...)", "numer zamówienia:^nr zam.")
+                   Otworz()
+                   Dim _Zdjecia As Control.ControlCollection = Drzewo().FlowLayoutPanel_Zdjecia.Controls
+                   Drzewo().DGV.CurrentCell = Wiersz("RO/2/2026").Cells(0)
+                   Assert.Empty(_Zdjecia)
+                   ' Order 1's number "numer zamówienia: 501" names the folder 501.
+                   Drzewo().DGV.CurrentCell = Wiersz("RO/1/2026").Cells(0)
+                   Assert.Equal(2, _Zdjecia.OfType(Of Program.JK_PictureBox).Count)
+                   Drzewo().HScrollBar_Zdjecia.Value = 50
+                   Assert.Equal(200, _Zdjecia(0).Width)
+                   Otworz()
+                   Assert.Equal(50, Drzewo().HScrollBar_Zdjecia.Value)
+                   Zamknij()
+               End Sub)
+        Finally
+            Ustawienia_Od_Nowa()
+            Sql("DELETE FROM cdn.TwrAtrybuty WHERE TwA_DeAId = 0; DELETE FROM cdn.DaneBinarne")
+        End Try
+    End Sub
+
 End Class

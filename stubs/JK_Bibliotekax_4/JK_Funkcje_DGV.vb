@@ -24,16 +24,21 @@ Public Module JK_Funkcje_DGV
         Next
     End Sub
 
+    ''' <summary>
+    ''' Puts the columns in their stored order.
+    ''' </summary>
     Public Sub JK_Funkcje_DGV_Columns_DisplayIndex_Read(ByVal _DGV As DataGridView)
-        Dim _Kolejnosc As New SortedDictionary(Of Integer, DataGridViewColumn)
+        Dim _Kolejnosc As New List(Of KeyValuePair(Of Integer, DataGridViewColumn))
         For Each _Kolumna As DataGridViewColumn In _DGV.Columns
             Dim _Indeks As Integer
-            If Integer.TryParse(JK_Rejestry.Rejestr_OdczytajPath_DopiszJakNieMa("Ustawienia DGV", _DGV.Name & "_" & _Kolumna.Name & "_DisplayIndex", _Kolumna.DisplayIndex) & "", _Indeks) AndAlso Not _Kolejnosc.ContainsKey(_Indeks) Then _Kolejnosc.Add(_Indeks, _Kolumna)
+            If Integer.TryParse(JK_Rejestry.Rejestr_OdczytajPath_DopiszJakNieMa("Ustawienia DGV", _DGV.Name & "_" & _Kolumna.Name & "_DisplayIndex", _Kolumna.DisplayIndex) & "", _Indeks) Then _Kolejnosc.Add(New KeyValuePair(Of Integer, DataGridViewColumn)(_Indeks, _Kolumna))
         Next
         _Odczyt_Kolejnosci = True
         Try
-            For Each _Para In _Kolejnosc
-                If _Para.Key < _DGV.Columns.Count Then _Para.Value.DisplayIndex = _Para.Key
+            ' In the stored order each column goes past the last place (Mono renumbers the places
+            ' after each move), so they end up in that order.
+            For Each _Para In _Kolejnosc.OrderBy(Function(p) p.Key)
+                _Para.Value.DisplayIndex = _DGV.Columns.Count
             Next
         Finally
             _Odczyt_Kolejnosci = False
