@@ -173,7 +173,7 @@ Public Class TestyDrzewo
                Drzewo().TextBox_Szukaj.Text = "^" & _RO4.Name & "^KOLOR"
                Enter(Drzewo().TextBox_Szukaj)
                Assert.Equal(6D, CDec(Status_W_Bazie("JK_DRADETRO_Kompletacja_Wyprodukowano", _RO4)))
-               Assert.Equal(1L, Wartosc("SELECT count(*) FROM dbo.JK_DRADETRO_Kompletacja"))
+               Assert.Equal(1L, Wartosc("SELECT count(*) FROM dbo.JK_DRADETRO_Kompletacja WHERE JK_DRADETRO_Kompletacja_KEY_Int = @p0", _Klucz))
 
                Drzewo().Button_Odswiez.PerformClick()
                Assert.Equal("W kompletacji", Wiersz(Wezel("RO/4/2026")).Cells("Column_Status").Value)

@@ -45,6 +45,7 @@ Public Class TestyStart
                Assert.Equal({"RO/2/2026", "RO/4/2026"}, Korzenie())
                Zamknij()
            End Sub)
+        Sql("DELETE FROM dbo.JK_DRADETRO_Kompletacja")
     End Sub
 
     <Fact>
