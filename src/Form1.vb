@@ -9,8 +9,9 @@ Public Class Form1
 
     Public Sub New()
         InitializeComponent()
-        ' The control reads it once, when it loads.
+        ' The "+1" button for produced pieces: the control shows it when this is set before it loads.
         JK_Formant_DGV_TreeView1.Button_Wyprodukowano_Visible = True
+        JK_Formant_DGV_TreeView1.Button_Wyprodukowano.Enabled = True
     End Sub
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load

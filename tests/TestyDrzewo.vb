@@ -166,7 +166,7 @@ Public Class TestyDrzewo
                CType(Drzewo().DGV.EditingControl, NumericUpDown).Value = 3
                Drzewo().DGV.EndEdit()
                Assert.Equal(3D, CDec(Status_W_Bazie("JK_DRADETRO_Kompletacja_Wyprodukowano", _RO4)))
-               Zdarzenie(Drzewo().Button_Wyprodukowano, "OnClick", EventArgs.Empty)
+               Drzewo().Button_Wyprodukowano.PerformClick()
                Assert.Equal(4D, CDec(Status_W_Bazie("JK_DRADETRO_Kompletacja_Wyprodukowano", _RO4)))
                Drzewo().TextBox_Szukaj.Text = "^" & _RO4.Name
                Enter(Drzewo().TextBox_Szukaj)
