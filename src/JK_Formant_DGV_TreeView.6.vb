@@ -24,8 +24,8 @@ Partial Public Class JK_Formant_DGV_TreeView
                 Case "pR2_AtrPoz", "pR3_AtrTwr"
 
                     Dim fRow As DataGridViewRow = DGV.Rows(fNodeTag._DGV_RowIndex)
-                    'Sesja 
-                    Dim Zapytanie As String = "'" & Replace(pSesja, "'", "''") & "',"
+                    'Uzytkownik, Sesja
+                    Dim Zapytanie As String = "'" & Replace(My.User.Name, "'", "''") & "','" & Replace(pSesja, "'", "''") & "',"
                     Zapytanie += "'" & Replace(lNode.Name, "'", "''") & "',"
                     Zapytanie += "'" & Replace(pNodeTag._Top_Text, "'", "''") & "',"
                     ' A fixed pattern keeps the date text independent of the current culture.
