@@ -82,7 +82,7 @@ Public Class JKDGV_Class
             If _Kolumna.DGV_KolumnaUzytkownika Then
                 _Kolumna_DGV = _DGV.Columns(_Kolumna.Nazwa)
             Else
-                _Kolumna_DGV = New DataGridViewTextBoxColumn With {.Name = _Kolumna.Nazwa, .ReadOnly = _Kolumna.DGV_TylkoDoOdczytu}
+                _Kolumna_DGV = New DataGridViewTextBoxColumn With {.Name = _Kolumna.Nazwa, .ReadOnly = _Kolumna.DGV_TylkoDoOdczytu, .DataPropertyName = _Kolumna.Nazwa}
                 _DGV.Columns.Add(_Kolumna_DGV)
             End If
             _Kolumna_DGV.DataPropertyName = _Kolumna.Nazwa
@@ -132,6 +132,12 @@ Public Class JKDGV_Class
             _Widok.RowFilter = ""
         Else
             _Widok.RowFilter = String.Join(" OR ", _Widok.Table.Columns.Cast(Of DataColumn).Select(Function(c) "Convert([" & c.ColumnName & "], 'System.String') LIKE '%" & _Wzor & "%'"))
+        End If
+        ' Rows grow to show wrapped texts (several lines, e.g. code, EAN and catalogue number) whole.
+        If _Kolumny.Kolumny.Any(Function(k) k.DGV_WrapMode) Then
+            For Each _Wiersz As DataGridViewRow In _DGV.Rows
+                _Wiersz.Height = Math.Max(_DGV.RowTemplate.Height, _Wiersz.Cells.Cast(Of DataGridViewCell).Max(Function(c) TextRenderer.MeasureText(c.FormattedValue & "", _DGV.Font, New Size(c.OwningColumn.Width, 0), TextFormatFlags.WordBreak).Height + 6))
+            Next
         End If
     End Sub
 

@@ -66,6 +66,7 @@ Public Module Module_JK_Tabele
     ''' <summary>
     ''' Adds the column, or changes its type when it is there. _Typ is a T-SQL type such as
     ''' [nvarchar](max), [numeric](18,4) or [datetime]; _Domyslna a default such as getdate() or -1.
+    ''' Texts become the stand-in's nvarchar, which compares without regard to letter case.
     ''' </summary>
     Public Sub Tabela_Kolumna_Zmien_Dodaj_Jak_Nie_Ma(ByVal _Schemat As String, ByVal _Baza As String, ByVal _Tabela As String, ByVal _Kolumna As String, ByVal _Typ As String, ByVal _Null As Boolean, ByVal _Domyslna As String)
         Dim _Typ_PG As String = Typ_PG(_Typ)
@@ -84,7 +85,7 @@ Public Module Module_JK_Tabele
         Dim _Rozmiar As String = _Dopasowanie.Groups(3).Value.Trim
         Select Case _Nazwa
             Case "nvarchar", "varchar", "nchar", "char"
-                Return IIf(_Rozmiar.ToLower = "max" Or _Rozmiar = "", "text", "varchar(" & _Rozmiar & ")")
+                Return "nvarchar"
             Case "numeric", "decimal"
                 Return "numeric(" & _Rozmiar & ")"
             Case "int"

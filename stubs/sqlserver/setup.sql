@@ -5,6 +5,9 @@ CREATE SCHEMA IF NOT EXISTS dbo;
 CREATE SCHEMA IF NOT EXISTS sys;
 
 CREATE DOMAIN public.datetime AS timestamp;
+-- Texts compare without regard to letter case, as under the ERP's SQL Server collation.
+CREATE COLLATION public.ci (PROVIDER = icu, LOCALE = 'und-u-ks-level2', DETERMINISTIC = false);
+CREATE DOMAIN public.nvarchar AS text COLLATE public.ci;
 CREATE FUNCTION public.getdate() RETURNS timestamp LANGUAGE sql AS $$ SELECT localtimestamp $$;
 CREATE FUNCTION public.isnull(anycompatible, anycompatible) RETURNS anycompatible LANGUAGE sql AS $$ SELECT coalesce($1, $2) $$;
 CREATE FUNCTION public.len(text) RETURNS integer LANGUAGE sql AS $$ SELECT length(rtrim($1)) $$;
@@ -26,29 +29,29 @@ CREATE FUNCTION public.object_id(text) RETURNS integer LANGUAGE sql STABLE AS $$
 
 CREATE FUNCTION cdn.AtrybutDateTimeValue(text) RETURNS text LANGUAGE sql AS $$ SELECT $1 $$;
 
-CREATE TABLE cdn.Magazyny (Mag_MagId integer PRIMARY KEY, Mag_Symbol text);
-CREATE TABLE cdn.Kontrahenci (Knt_KntId integer PRIMARY KEY, Knt_Kod text);
+CREATE TABLE cdn.Magazyny (Mag_MagId integer PRIMARY KEY, Mag_Symbol nvarchar);
+CREATE TABLE cdn.Kontrahenci (Knt_KntId integer PRIMARY KEY, Knt_Kod nvarchar);
 CREATE TABLE cdn.Towary (
-  Twr_TwrId integer PRIMARY KEY, Twr_Kod text, Twr_Nazwa text, Twr_EAN text, Twr_NumerKat text,
+  Twr_TwrId integer PRIMARY KEY, Twr_Kod nvarchar, Twr_Nazwa nvarchar, Twr_EAN nvarchar, Twr_NumerKat nvarchar,
   Twr_Typ integer DEFAULT 1, Twr_Produkt integer DEFAULT 0, Twr_NieAktywny integer DEFAULT 0,
   Twr_TS_Mod timestamp DEFAULT localtimestamp);
 CREATE TABLE cdn.TwrCeny (TwC_TwCId serial PRIMARY KEY, TwC_TwrID integer, TwC_TwCNumer integer, TwC_Wartosc numeric(18,2));
 CREATE TABLE cdn.TraNag (
   TrN_TrNID integer PRIMARY KEY, TrN_TypDokumentu integer, TrN_Rodzaj integer, TrN_Bufor integer DEFAULT 0,
-  TrN_ZwroconoCalaIlosc integer DEFAULT 0, TrN_NumerPelny text, TrN_NumerString text, TrN_NumerNr integer,
-  TrN_NumerObcy text, TrN_DataDok timestamp, TrN_PodID integer, TrN_PodNazwa1 text, TrN_MagZrdId integer,
+  TrN_ZwroconoCalaIlosc integer DEFAULT 0, TrN_NumerPelny nvarchar, TrN_NumerString nvarchar, TrN_NumerNr integer,
+  TrN_NumerObcy nvarchar, TrN_DataDok timestamp, TrN_PodID integer, TrN_PodNazwa1 nvarchar, TrN_MagZrdId integer,
   TrN_RazemBrutto numeric(18,2), TrN_TS_Mod timestamp DEFAULT localtimestamp);
 CREATE TABLE cdn.TraElem (
-  TrE_TrEID integer PRIMARY KEY, TrE_TrNId integer, TrE_TwrId integer, TrE_MagId integer, TrE_TwrKod text,
-  TrE_TwrNazwa text, TrE_TwrEAN text, TrE_TwrNumerKat text, TrE_DataDok timestamp, TrE_Ilosc numeric(18,4),
-  TrE_IloscJM numeric(18,4), TrE_Jm text, TrE_WartoscZakupu numeric(18,2));
-CREATE TABLE cdn.DefAtrybuty (DeA_DeAId integer PRIMARY KEY, DeA_Kod text, DeA_Nazwa text, DeA_Typ integer, DeA_Format integer);
-CREATE TABLE cdn.DokAtrybuty (DAt_DAtId integer PRIMARY KEY, DAt_TrNId integer, DAt_DeAId integer, DAt_Kod text, DAt_WartoscTxt text);
-CREATE TABLE cdn.TraElemAtr (TrA_TrAId integer PRIMARY KEY, TrA_TrEId integer, TrA_DeAId integer, TrA_Kod text, TrA_Wartosc text);
+  TrE_TrEID integer PRIMARY KEY, TrE_TrNId integer, TrE_TwrId integer, TrE_MagId integer, TrE_TwrKod nvarchar,
+  TrE_TwrNazwa nvarchar, TrE_TwrEAN nvarchar, TrE_TwrNumerKat nvarchar, TrE_DataDok timestamp, TrE_Ilosc numeric(18,4),
+  TrE_IloscJM numeric(18,4), TrE_Jm nvarchar, TrE_WartoscZakupu numeric(18,2));
+CREATE TABLE cdn.DefAtrybuty (DeA_DeAId integer PRIMARY KEY, DeA_Kod nvarchar, DeA_Nazwa nvarchar, DeA_Typ integer, DeA_Format integer);
+CREATE TABLE cdn.DokAtrybuty (DAt_DAtId integer PRIMARY KEY, DAt_TrNId integer, DAt_DeAId integer, DAt_Kod nvarchar, DAt_WartoscTxt nvarchar);
+CREATE TABLE cdn.TraElemAtr (TrA_TrAId integer PRIMARY KEY, TrA_TrEId integer, TrA_DeAId integer, TrA_Kod nvarchar, TrA_Wartosc nvarchar);
 CREATE TABLE cdn.DaneBinarne (DAB_DABID integer PRIMARY KEY, DAB_Wartosc bytea);
-CREATE TABLE cdn.TwrAtrybuty (TwA_TwAId serial PRIMARY KEY, TwA_TwrId integer, TwA_DeAId integer, TwA_WartoscTxt text, TwA_DABID integer);
+CREATE TABLE cdn.TwrAtrybuty (TwA_TwAId serial PRIMARY KEY, TwA_TwrId integer, TwA_DeAId integer, TwA_WartoscTxt nvarchar, TwA_DABID integer);
 CREATE TABLE cdn.ProdReceptury (PdR_PdRId integer PRIMARY KEY, PdR_TwrId integer, PdR_Domyslna integer DEFAULT 1, PdR_TS_Mod timestamp DEFAULT localtimestamp);
-CREATE TABLE cdn.ProdSkladniki (PdS_PdSId integer PRIMARY KEY, PdS_PdRId integer, PdS_TwrId integer, PdS_MagId integer, PdS_Ilosc numeric(18,4), PdS_Jm text);
+CREATE TABLE cdn.ProdSkladniki (PdS_PdSId integer PRIMARY KEY, PdS_PdRId integer, PdS_TwrId integer, PdS_MagId integer, PdS_Ilosc numeric(18,4), PdS_Jm nvarchar);
 -- Stock on hand per warehouse and goods (what dbo.JK_DostepneMagTwr sums up to a date).
 CREATE TABLE cdn.TwrZasoby (TwZ_TwZId serial PRIMARY KEY, TwZ_TwrId integer, TwZ_MagId integer, TwZ_Ilosc numeric(18,4), TwZ_Data timestamp DEFAULT localtimestamp);
 
