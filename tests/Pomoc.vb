@@ -14,11 +14,13 @@ Public Module Pomoc
     Public ReadOnly Serwer As String = If(Environment.GetEnvironmentVariable("JK_SQL_SERWER"), "Host=localhost;Port=54329;Username=postgres")
     Public ReadOnly Folder As String = IO.Path.GetDirectoryName(GetType(Pomoc).Assembly.Location)
     Public ReadOnly Rejestr As String = IO.Path.Combine(IO.Path.GetTempPath, "jk_testy_rejestr.xml")
+    Private _Uruchomione As Boolean
     Private _Watek As Thread
     Private _Okno As Control
 
     Private Sub Start()
-        If Not IsNothing(_Watek) Then Exit Sub
+        If _Uruchomione Then Exit Sub
+        _Uruchomione = True
         Using _Polaczenie As New NpgsqlConnection(Serwer & ";Database=postgres")
             _Polaczenie.Open()
             Call New NpgsqlCommand("DROP DATABASE IF EXISTS jk_testy WITH (FORCE); CREATE DATABASE jk_testy", _Polaczenie).ExecuteNonQuery()
@@ -62,15 +64,7 @@ Public Module Pomoc
     End Sub
 
     Public Sub Sql(ByVal _Polecenie As String, ParamArray _Parametry() As Object)
-        If IsNothing(Environment.GetEnvironmentVariable("JK_SQL")) Then Start()
-        Using _Polaczenie As New NpgsqlConnection(Environment.GetEnvironmentVariable("JK_SQL") & ";Pooling=false")
-            _Polaczenie.Open()
-            Dim _Komenda As New NpgsqlCommand(_Polecenie, _Polaczenie)
-            For i As Integer = 0 To _Parametry.Length - 1
-                _Komenda.Parameters.AddWithValue("p" & i, _Parametry(i))
-            Next
-            _Komenda.ExecuteNonQuery()
-        End Using
+        Wartosc(_Polecenie, _Parametry)
     End Sub
 
     Public Function Wartosc(ByVal _Zapytanie As String, ParamArray _Parametry() As Object) As Object
