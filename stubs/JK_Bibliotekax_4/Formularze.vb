@@ -16,7 +16,6 @@ Public Class JK_Form_WprowadzMemo
         Dim _OK As New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
         _Panel.Controls.AddRange({_Anuluj, _OK})
         Controls.AddRange({TextBox, Label, _Panel})
-        AcceptButton = Nothing
         CancelButton = _Anuluj
     End Sub
 
