@@ -124,6 +124,20 @@ Public Module Pomoc
         _Obiekt.GetType.GetMethod(_Metoda, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {_Argument.GetType}, Nothing).Invoke(_Obiekt, {_Argument})
     End Sub
 
+    ''' <summary>
+    ''' A left click in a grid cell, _X and _Y pixels into it.
+    ''' </summary>
+    Public Sub Klik(ByVal _DGV As DataGridView, ByVal _Kolumna As Integer, ByVal _Wiersz As Integer, Optional ByVal _X As Integer = 5, Optional ByVal _Y As Integer = 5)
+        Zdarzenie(_DGV, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(_Kolumna, _Wiersz, _X, _Y, New MouseEventArgs(MouseButtons.Left, 1, _X, _Y, 0)))
+    End Sub
+
+    ''' <summary>
+    ''' A left click in the tree cell of the node's row, _X pixels from its left edge.
+    ''' </summary>
+    Public Sub Klik(ByVal _Wezel As TreeNode, ByVal _X As Integer)
+        Klik(Drzewo().DGV, 0, Wiersz(_Wezel).Index, _X, Wiersz(_Wezel).Height \ 2)
+    End Sub
+
     Public Sub Enter(ByVal _Pole As TextBox)
         Zdarzenie(_Pole, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub

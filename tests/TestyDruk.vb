@@ -3,11 +3,6 @@
 ''' </summary>
 Public Class TestyDruk
 
-    Private Sub Zaznacz(ByVal _Wezel As TreeNode, ByVal _X As Integer)
-        Dim _Wiersz As DataGridViewRow = Wiersz(_Wezel)
-        Zdarzenie(Drzewo().DGV, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(0, _Wiersz.Index, _X, _Wiersz.Height \ 2, New MouseEventArgs(MouseButtons.Left, 1, _X, 0, 0)))
-    End Sub
-
     <Fact>
     Public Sub Zapotrzebowanie_zapisuje_wiersze_i_otwiera_raport()
         UI(Sub()
@@ -17,7 +12,7 @@ Public Class TestyDruk
                Sql("INSERT INTO dbo.JK_DRADETRO_Kompletacja_Wydr (JK_DRADETRO_Kompletacja_Wydr_User, JK_DRADETRO_Kompletacja_Wydr_Sesja) VALUES (@p0, 'stara')", _Uzytkownik)
                ' The order's tick box also ticks its line ("zaznaczaj podrzędne").
                Dim _RO4 As TreeNode = Wezel("RO/4/2026")
-               Zaznacz(_RO4, 40)
+               Klik(_RO4, 40)
                Drzewo().Button_Drukuj.PerformClick()
                Dim _Raport = Application.OpenForms.OfType(Of JK_Bibliotekax_4.JK_Drukuj).Single
                Assert.EndsWith("ZapotrzebowanieRO1.RPT", _Raport.Raport)
@@ -54,8 +49,8 @@ Public Class TestyDruk
                    Dim _Zestaw As TreeNode = Wezel("RO/4/2026").Nodes(0)
                    Drzewo().TSMI_Rozwin1Poziom.PerformClick()
                    ' A line's tick box: after the icon, its expander and one level of indent (16 + 16 + 16).
-                   Zaznacz(_Zestaw, 56)
-                   Zaznacz(Wezel("RO/2/2026"), 40)
+                   Klik(_Zestaw, 56)
+                   Klik(Wezel("RO/2/2026"), 40)
                    Dim _Menu = Drzewo().CMS_DrukujOpcje.Items.Cast(Of ToolStripItem)
                    _Menu.First(Function(p) p.Text = "Etykieta (ilość x 1)").PerformClick()
                    Dim _Etykiety = IO.Directory.GetFiles(_Drukarka, "etykieta_*").Select(Function(p) IO.File.ReadAllText(p, Text.Encoding.GetEncoding("windows-1252"))).OrderBy(Function(t) t).ToArray

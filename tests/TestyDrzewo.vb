@@ -5,14 +5,6 @@ Imports Program = JK_DRADETRO_Kompletacja
 ''' </summary>
 Public Class TestyDrzewo
 
-    ''' <summary>
-    ''' A left click in the tree cell of the node's row, _X pixels from its left edge.
-    ''' </summary>
-    Private Sub Klik(ByVal _Wezel As TreeNode, ByVal _X As Integer)
-        Dim _Wiersz As DataGridViewRow = Wiersz(_Wezel)
-        Zdarzenie(Drzewo().DGV, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(0, _Wiersz.Index, _X, _Wiersz.Height \ 2, New MouseEventArgs(MouseButtons.Left, 1, _X, 0, 0)))
-    End Sub
-
     Private Sub Wybierz(ByVal _Wezel As TreeNode)
         Drzewo().DGV.CurrentCell = Wiersz(_Wezel).Cells(0)
     End Sub

@@ -98,7 +98,7 @@ Public Class TestyForm2
                    Assert.Equal({"SKL_A", "SKL_B"}, Teksty(_F.DGV_Mapowania, "Twr_Kod"))
                    Dim _Tick = _F.DGV_Mapowania.Columns("Column_CheckBox").Index
                    For Each _Wiersz As DataGridViewRow In _F.DGV_Mapowania.Rows
-                       Zdarzenie(_F.DGV_Mapowania, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(_Tick, _Wiersz.Index, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+                       Klik(_F.DGV_Mapowania, _Tick, _Wiersz.Index)
                    Next
                    _F.Button_Map_Usun_Checked.PerformClick()
                    Assert.Equal(0L, Wartosc("SELECT count(*) FROM dbo.JK_DRADETRO_Kompletacja_Map"))

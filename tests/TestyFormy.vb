@@ -6,10 +6,6 @@ Imports Program = JK_DRADETRO_Kompletacja
 ''' </summary>
 Public Class TestyFormy
 
-    Private Sub Kliknij(ByVal _DGV As DataGridView, ByVal _Kolumna As Integer, ByVal _Wiersz As Integer)
-        Zdarzenie(_DGV, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(_Kolumna, _Wiersz, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
-    End Sub
-
     Private Function Status() As String()
         Return CType(JK_Bibliotekax_4.Form_Status_Formatka.Controls(0), ListBox).Items.Cast(Of String).Select(Function(l) l.Substring(10)).ToArray
     End Function
@@ -24,8 +20,8 @@ Public Class TestyFormy
                    Assert.Equal({"UWAGI_DOK"}, _Kody(_F.DGV_AtrDok))
                    Assert.Equal({"KOLOR", "MATERIAL"}, _Kody(_F.DGV_AtrPoz))
                    ' Ticks: the line attribute KOLOR, and KOLOR as the only goods attribute.
-                   Kliknij(_F.DGV_AtrPoz, _F.DGV_AtrPoz_Check.Index, 0)
-                   Kliknij(_F.DGV_AtrTwr, _F.DGV_AtrTwr_Check.Index, 0)
+                   Klik(_F.DGV_AtrPoz, _F.DGV_AtrPoz_Check.Index, 0)
+                   Klik(_F.DGV_AtrTwr, _F.DGV_AtrTwr_Check.Index, 0)
                    Assert.Equal({"1", "1", ""}, {Program.Module2.Rejestr_Pokazuj_atrybuty_pozycji, Program.Module2.Rejestr_Pokazuj_atrybuty_towaru, Program.Module2.Rejestr_Pokazuj_atrybuty_dokumentu})
                    _F.Button_Zapisz.PerformClick()
                    Drzewo().Button_Odswiez.PerformClick()
@@ -79,7 +75,7 @@ Public Class TestyFormy
                    Assert.Equal({"Rozpoczynam zapis zmian PWP/RWS", "Wresja DEMO nie zapisuje dokumentów!"}, Status.Skip(Status.Length - 2).ToArray)
                    Assert.Equal(1D, CDec(Wartosc("SELECT TrE_Ilosc FROM cdn.TraElem WHERE TrE_TrEID = 71")))
                    ' Accepting the ticked document stops at the licence check too.
-                   Kliknij(_F.DGV_Dok, _F.DGV_Dok.Columns("Column_CheckBox").Index, 1)
+                   Klik(_F.DGV_Dok, _F.DGV_Dok.Columns("Column_CheckBox").Index, 1)
                    _F.Button_Kompletuj.PerformClick()
                    Assert.Equal({"Rozpoczynam akceptowanie PWP/RWS", "Wresja DEMO nie akceptowanie dokumentów!"}, Status.Skip(Status.Length - 2).ToArray)
                    Assert.Equal(2L, Wartosc("SELECT count(*) FROM cdn.TraNag WHERE TrN_Bufor = 1"))

@@ -6,13 +6,11 @@ Public Module JK_Funkcje_Graficzne
     ''' Background of the message window.
     ''' </summary>
     Public Enum _Tlo
-        Normalne = 0
         Czerwone = 1
         Pytanie = 6
     End Enum
 
     Public Enum _Ikona
-        Brak = 0
         Blad = 1
         Pytanie = 16
     End Enum
@@ -29,7 +27,6 @@ Public Module JK_Funkcje_Graficzne
         ''' Side of a square picture in pixels.
         ''' </summary>
         Public Enum Size
-            _16 = 16
             _32 = 32
         End Enum
     End Structure

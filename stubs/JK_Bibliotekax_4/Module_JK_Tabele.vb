@@ -84,16 +84,14 @@ Public Module Module_JK_Tabele
         Dim _Nazwa As String = _Dopasowanie.Groups(1).Value.ToLower
         Dim _Rozmiar As String = _Dopasowanie.Groups(3).Value.Trim
         Select Case _Nazwa
-            Case "nvarchar", "varchar", "nchar", "char"
+            Case "nvarchar"
                 Return "nvarchar"
             Case "numeric", "decimal"
                 Return "numeric(" & _Rozmiar & ")"
             Case "int"
                 Return "integer"
-            Case "binary", "varbinary", "image"
+            Case "binary"
                 Return "bytea"
-            Case "bit"
-                Return "boolean"
             Case Else
                 Return _Nazwa
         End Select

@@ -8,8 +8,6 @@ Public Module Module_Komunikat
     Public Enum JK_Komunikat_DialogResult_Enum
         Brak = 0
         Tak = 1
-        Nie = 2
-        Anuluj = 3
     End Enum
 
     ''' <summary>
