@@ -328,7 +328,7 @@ Partial Public Class JK_Formant_DGV_TreeView
     Private Sub CtrlC(_Typ As CtrlC_Typ)
         Select Case _Typ
             Case CtrlC_Typ.Text
-                If Not IsNothing(_Current_Cell) Then
+                If Not IsNothing(_Current_Cell) AndAlso _Current_Cell.Value & "" <> "" Then
                     Clipboard.SetText(_Current_Cell.Value & "")
                 End If
             Case CtrlC_Typ.Image

@@ -340,11 +340,11 @@ Partial Public Class JK_Formant_DGV_TreeView
         Dim RowsA As Integer
         Dim MColls As Integer
 
-        ' Columns whose DataPropertyName is missing from the node's table are left empty.
+        ' Columns whose DataPropertyName is missing from the node's table, and a photo cell without a photo, are left empty.
         For i = 2 To DGV.Columns.Count - 1
             If DGV.Columns(i).DataPropertyName.Trim <> "" Then
                 MColls = NT1._DataRowView.DataView.Table.Columns.IndexOf(DGV.Columns(i).DataPropertyName)
-                If MColls > -1 Then NR1.Cells(i).Value = NT1._DataRowView.Row.ItemArray(MColls)
+                If MColls > -1 AndAlso Not (i = DGV_Col_FOTO_Index AndAlso IsDBNull(NT1._DataRowView.Row.ItemArray(MColls))) Then NR1.Cells(i).Value = NT1._DataRowView.Row.ItemArray(MColls)
             End If
         Next
 
