@@ -9,9 +9,11 @@ Public Class Form1
 
     Public Sub New()
         InitializeComponent()
-        ' The "+1" button for produced pieces: the control shows it when this is set before it loads.
+        ' The scanner station: the "+1" button for produced pieces (the control shows it when this is
+        ' set before it loads), and the focus back in the search box after each action for the next scan.
         JK_Formant_DGV_TreeView1.Button_Wyprodukowano_Visible = True
         JK_Formant_DGV_TreeView1.Button_Wyprodukowano.Enabled = True
+        JK_Formant_DGV_TreeView1.Obsluga_Czytnikiem_Kodow = True
     End Sub
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -18,7 +18,7 @@ Partial Public Class JK_Formant_DGV_TreeView
         _Ustawienie_Flagi_dost = _Ustawienie_Flagi_Tag._Dostepne_Ilosc >= 0
         '----------------------------------------------
         Select Case _Ustawienie_Flagi_Tag._Symbol
-            Case "pR1_AtrDok"
+            Case "pR1_AtrTwr"
                 Ustaw_Node_Image(_Node, Flaga.AtrybutDokumentu)
             Case "pR2_AtrPoz", "pR3_AtrTwr"
                 Ustaw_Node_Image(_Node, Flaga.AtrybutTowaru)
@@ -406,6 +406,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                 If _Row_Index > -1 Then
 
                     DGV.FirstDisplayedScrollingRowIndex = _Row_Index
+                    DGV.ClearSelection()
                     DGV.Rows.Item(_Row_Index).Selected = True
                 Else
                     DGV.ClearSelection()

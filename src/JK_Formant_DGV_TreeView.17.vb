@@ -6,7 +6,7 @@ Partial Public Class JK_Formant_DGV_TreeView
     ''' Document attributes of an order (pR1) as its child nodes.
     ''' </summary>
     Private Sub Dodaj_Atrybut_1(ByVal _Node As TreeNode, ByVal _Wiersz As DataRow)
-        If Pokazuj_Atrybuty_Dokumentu Then Dodaj_Atrybuty(_Node, pTab_1_Atr_View.FindRows(_Wiersz("Trn_TrnID")), "pR1_AtrDok", "DAt_DAtId", Flaga.AtrybutDokumentu)
+        If Pokazuj_Atrybuty_Dokumentu Then Dodaj_Atrybuty(_Node, pTab_1_Atr_View.FindRows(_Wiersz("Trn_TrnID")), "pR1_AtrTwr", "DAt_DAtId", Flaga.AtrybutDokumentu)
     End Sub
 
     ''' <summary>
