@@ -102,13 +102,15 @@ Public Class JKDGV_Class
                                                                                          If e.KeyCode = Keys.Enter Then Filtruj(_TextBox_Filtruj.Text)
                                                                                      End Sub
         If Not IsNothing(Button_Odswiez) Then AddHandler Button_Odswiez.Click, Sub() Odswiez_DGV()
-        ' The tick column turns on a click even in a read-only grid.
+        ' The tick column turns on a click in a read-only grid too (an editable grid turns it itself).
         If Kolumna_CheckBox Then AddHandler _DGV.CellMouseClick, Sub(sender As Object, e As DataGridViewCellMouseEventArgs)
-                                                                     If e.RowIndex > -1 AndAlso e.ColumnIndex = _DGV.Columns("Column_CheckBox").Index Then
+                                                                     If e.RowIndex > -1 AndAlso e.ColumnIndex = _DGV.Columns("Column_CheckBox").Index AndAlso _DGV.Rows(e.RowIndex).Cells(e.ColumnIndex).ReadOnly Then
                                                                          _DGV.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Not CBool(If(_DGV.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, False))
                                                                      End If
                                                                  End Sub
 
+        ' Mono builds the rows anew when the grid's window is made (a hidden tab shown first): they are fitted again.
+        AddHandler _DGV.DataBindingComplete, Sub() Dopasuj_Wiersze()
         Odswiez_DGV()
     End Sub
 
@@ -133,7 +135,13 @@ Public Class JKDGV_Class
         Else
             _Widok.RowFilter = String.Join(" OR ", _Widok.Table.Columns.Cast(Of DataColumn).Select(Function(c) "Convert([" & c.ColumnName & "], 'System.String') LIKE '%" & _Wzor & "%'"))
         End If
-        ' Rows grow to show wrapped texts (several lines, e.g. code, EAN and catalogue number) whole.
+        Dopasuj_Wiersze()
+    End Sub
+
+    ''' <summary>
+    ''' Rows grow to show wrapped texts (several lines, e.g. code, EAN and catalogue number) whole.
+    ''' </summary>
+    Private Sub Dopasuj_Wiersze()
         If _Kolumny.Kolumny.Any(Function(k) k.DGV_WrapMode) Then
             For Each _Wiersz As DataGridViewRow In _DGV.Rows
                 _Wiersz.Height = Math.Max(_DGV.RowTemplate.Height, _Wiersz.Cells.Cast(Of DataGridViewCell).Max(Function(c) TextRenderer.MeasureText(c.FormattedValue & "", _DGV.Font, New Size(c.OwningColumn.Width, 0), TextFormatFlags.WordBreak).Height + 6))
