@@ -125,10 +125,14 @@ Public Module Pomoc
     End Sub
 
     ''' <summary>
-    ''' A left click in a grid cell, _X and _Y pixels into it.
+    ''' A left click (button down, click, up) in a shown grid cell, _X and _Y pixels into it; by default in its middle.
     ''' </summary>
-    Public Sub Klik(ByVal _DGV As DataGridView, ByVal _Kolumna As Integer, ByVal _Wiersz As Integer, Optional ByVal _X As Integer = 5, Optional ByVal _Y As Integer = 5)
-        Zdarzenie(_DGV, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(_Kolumna, _Wiersz, _X, _Y, New MouseEventArgs(MouseButtons.Left, 1, _X, _Y, 0)))
+    Public Sub Klik(ByVal _DGV As DataGridView, ByVal _Kolumna As Integer, ByVal _Wiersz As Integer, Optional ByVal _X As Integer = -1, Optional ByVal _Y As Integer = -1)
+        Dim _Komorka As Rectangle = _DGV.GetCellDisplayRectangle(_Kolumna, _Wiersz, False)
+        Dim _Mysz As New MouseEventArgs(MouseButtons.Left, 1, _Komorka.X + If(_X < 0, _Komorka.Width \ 2, _X), _Komorka.Y + If(_Y < 0, _Komorka.Height \ 2, _Y), 0)
+        For Each _Metoda In {"OnMouseDown", "OnMouseClick", "OnMouseUp"}
+            Zdarzenie(_DGV, _Metoda, _Mysz)
+        Next
     End Sub
 
     ''' <summary>

@@ -83,7 +83,8 @@ Public Class TestyDrzewo
                Dim _Szukaj = Function(_Tekst As String) As String
                                  Drzewo().TextBox_Szukaj.Text = _Tekst
                                  Enter(Drzewo().TextBox_Szukaj)
-                                 Return Drzewo().DGV.SelectedRows(0).Cells("Column_TreeView").Value
+                                 ' Only the match is selected, not the earlier ones too.
+                                 Return Drzewo().DGV.SelectedRows.Cast(Of DataGridViewRow).Single.Cells("Column_TreeView").Value
                              End Function
                Assert.Equal("[TZ] WYROB", _Szukaj("wyrób z"))
                Assert.Equal("[TP] SKL_B", _Szukaj("KAT-12"))
@@ -178,6 +179,60 @@ Public Class TestyDrzewo
     End Sub
 
     <Fact>
+    Public Sub Wiersz_atrybutu_dokumentu_ma_statusy_atrybutu()
+        UI(Sub()
+               Otworz()
+               Drzewo().Button_ExpandAll.PerformClick()
+               Dim _Atrybut As DataGridViewRow = Wiersz("Uwagi dokumentu")
+               Assert.Equal({" ", "Sprawdzony", "Do poprawy"}, CType(CType(_Atrybut.Cells("Column_Status"), DataGridViewComboBoxCell).DataSource, ArrayList).Cast(Of String).ToArray)
+               ' Its produced count is not edited, as for line attributes.
+               Drzewo().DGV.CurrentCell = _Atrybut.Cells("Column_Wyprodukowano")
+               Drzewo().DGV.BeginEdit(True)
+               Assert.False(Drzewo().DGV.IsCurrentCellInEditMode)
+               Drzewo().DGV.CurrentCell = _Atrybut.Cells("Column_Status")
+               Drzewo().DGV.BeginEdit(True)
+               CType(Drzewo().DGV.EditingControl, ComboBox).SelectedItem = "Do poprawy"
+               Drzewo().DGV.EndEdit()
+               Otworz()
+               Assert.Equal("Do poprawy", Wiersz("Uwagi dokumentu").Cells("Column_Status").Value)
+               Zamknij()
+           End Sub)
+        Sql("DELETE FROM dbo.JK_DRADETRO_Kompletacja")
+    End Sub
+
+    <Fact>
+    Public Sub Stanowisko_z_czytnikiem_wraca_do_pola_szukaj()
+        UI(Sub()
+               Otworz()
+               Drzewo().DGV.CurrentCell = Wiersz("RO/4/2026").Cells(0)
+               ' After each action the focus is back in the search box, where the next scan lands.
+               For Each _Przycisk As Button In {Drzewo().Button_Wyprodukowano, Drzewo().Button_Odswiez, Drzewo().Button_ExpandAll, Drzewo().Button_CheckAll}
+                   Drzewo().DGV.Focus()
+                   _Przycisk.PerformClick()
+                   Assert.True(Drzewo().TextBox_Szukaj.Focused, _Przycisk.Name)
+               Next
+               Zamknij()
+           End Sub)
+        Sql("DELETE FROM dbo.JK_DRADETRO_Kompletacja")
+    End Sub
+
+    <Fact>
+    Public Sub Wiersze_bez_zdjecia_maja_pusta_komorke_zdjecia()
+        Try
+            UI(Sub()
+                   Otworz()
+                   ' Lines and components without a photo: their rows are sized (and painted) with the photo column shown.
+                   Drzewo().TSMI_AutomatycznaWysokoscWierszy.PerformClick()
+                   Drzewo().Button_ExpandAll.PerformClick()
+                   Assert.Null(Wiersz("[TP] SKL_B").Cells("Column_Foto").Value)
+                   Zamknij()
+               End Sub)
+        Finally
+            Ustawienia_Od_Nowa()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Kolumny_ukryj_pokaz_szerokosc_i_kolejnosc_po_restarcie()
         Try
             UI(Sub()
@@ -249,6 +304,11 @@ Public Class TestyDrzewo
                Drzewo().TSMI_CtrlC.PerformClick()
                Assert.Equal("Klient Pierwszy", Clipboard.GetText)
                _Kliknij("Column_Kod")
+               Zdarzenie(Drzewo().DGV, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
+               Assert.Equal("KLIENT1", Clipboard.GetText)
+               ' No remarks saved yet: an empty cell copies nothing, from the menu or with Ctrl+C.
+               _Kliknij("Column_Uwagi")
+               Drzewo().TSMI_CtrlC.PerformClick()
                Zdarzenie(Drzewo().DGV, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
                Assert.Equal("KLIENT1", Clipboard.GetText)
                Zamknij()

@@ -66,6 +66,9 @@ Public Class TestyForm2
                    Dim _F As Program.Form2 = Otworz_Form2()
                    Sql("INSERT INTO dbo.JK_DRADETRO_Kompletacja_OczATR (JK_DRADETRO_Kompletacja_OczATR_AtrID, JK_DRADETRO_Kompletacja_OczATR_Wartosc) VALUES (1, 'Kolor:')")
                    _F.TabControl1.SelectedIndex = 1
+                   Application.DoEvents()
+                   ' The goods show as soon as the tab opens: each row holds code, EAN and catalogue number, three lines.
+                   Assert.All(_F.DGV_Towary.Rows.Cast(Of DataGridViewRow), Sub(w) Assert.True(w.Height >= 3 * _F.DGV_Towary.Font.Height))
                    Wybierz(_F.DGV_Mapowanie_Atrybuty, "DGV_Mapowanie_Atrybuty_Atr", "[KOLOR] Kolor")
                    ' Cleaned values only are offered, until the uncleaned ones are asked for too.
                    Assert.Equal({"ZIELONY-X"}, Teksty(_F.DGV_Mapowanie_AtrybutyWartosci, "DGV_Mapowanie_AtrybutyWartosci_Wart"))

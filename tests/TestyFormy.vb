@@ -74,8 +74,13 @@ Public Class TestyFormy
                    _F.DGV_Dok.CurrentCell = _F.DGV_Dok.Rows(1).Cells("Trn_NumerPelny")
                    Assert.Equal({"Rozpoczynam zapis zmian PWP/RWS", "Wresja DEMO nie zapisuje dokumentów!"}, Status.Skip(Status.Length - 2).ToArray)
                    Assert.Equal(1D, CDec(Wartosc("SELECT TrE_Ilosc FROM cdn.TraElem WHERE TrE_TrEID = 71")))
-                   ' Accepting the ticked document stops at the licence check too.
-                   Klik(_F.DGV_Dok, _F.DGV_Dok.Columns("Column_CheckBox").Index, 1)
+                   ' A click ticks a document, a second one unticks it; accepting the ticked one stops at the licence check too.
+                   Dim _Tick As DataGridViewCell = _F.DGV_Dok.Rows(1).Cells("Column_CheckBox")
+                   Klik(_F.DGV_Dok, _Tick.ColumnIndex, 1)
+                   Assert.True(_Tick.EditedFormattedValue)
+                   Klik(_F.DGV_Dok, _Tick.ColumnIndex, 1)
+                   Assert.False(_Tick.EditedFormattedValue)
+                   Klik(_F.DGV_Dok, _Tick.ColumnIndex, 1)
                    _F.Button_Kompletuj.PerformClick()
                    Assert.Equal({"Rozpoczynam akceptowanie PWP/RWS", "Wresja DEMO nie akceptowanie dokumentów!"}, Status.Skip(Status.Length - 2).ToArray)
                    Assert.Equal(2L, Wartosc("SELECT count(*) FROM cdn.TraNag WHERE TrN_Bufor = 1"))
@@ -93,6 +98,9 @@ Public Class TestyFormy
             UI(Sub()
                    JK_Bibliotekax_4.Rejestr_Zapisz("Czy na tym stanowisku importować zdjęcia <Tak/Nie>", "Tak")
                    Dim _Form1 As Program.Form1 = Otworz()
+                   ' Form1 creates the import with the control's photo menu; the licence leaves it off although the setting says yes.
+                   Dim _Import As Program.JK_Get_Foto_from_mySQL_http = GetType(Program.Form1).GetField("Pobieranie_Zdjec", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(_Form1)
+                   Assert.False(_Import.Czy_Pobieranie_Aktywne)
                    Assert.DoesNotContain(_Form1.SS_Dolny.Items.Cast(Of ToolStripItem), Function(p) p.Text.StartsWith("Pobieranie zdjęć"))
                    Drzewo().TSMI_Zdjecia_PobierzTeraz.PerformClick()
                    Drzewo().TSMI_Zdjecia_UruchomPobieranie.PerformClick()

@@ -23,8 +23,8 @@ Public Class TestyStart
                Sql("INSERT INTO dbo.JK_DRADETRO_Kompletacja (JK_DRADETRO_Kompletacja_KEY, JK_DRADETRO_Kompletacja_KEY_Int, JK_DRADETRO_Kompletacja_Status) VALUES (@p0, @p1, 'Skompletowany')", CStr(_Klucz), _Klucz)
                Otworz()
            End Sub)
-        For Each _Obiekt In {"dbo.jk_dradetro_kompletacja", "dbo.jk_dradetro_kompletacja_wydr", "dbo.jk_dradetro_kompletacja_prac", "dbo.jk_kompletacja_telem", "dbo.jk_kompletacja_telem1", "dbo.jk_kompletacja_rec"}
-            Assert.NotNull(Wartosc("SELECT to_regclass(@p0)::text", _Obiekt))
+        For Each _Obiekt In {"jk_dradetro_kompletacja", "jk_dradetro_kompletacja_wydr", "jk_dradetro_kompletacja_prac", "jk_kompletacja_telem", "jk_kompletacja_telem1", "jk_kompletacja_rec"}
+            Assert.Equal(_Obiekt, Wartosc("SELECT to_regclass(@p0)::text", "dbo." & _Obiekt))
         Next
         UI(Sub()
                Assert.Equal({"RO/1/2026", "RO/2/2026", "RO/4/2026"}, Korzenie())
@@ -43,9 +43,15 @@ Public Class TestyStart
                ' Without "show without available components" the order with the short component goes.
                Program.My.MyProject.Forms.Form1.CheckBox_PokazBezDostepnychSkladnikow.Checked = False
                Assert.Equal({"RO/2/2026", "RO/4/2026"}, Korzenie())
+               ' "Hide documents without lines to kit": only orders with goods whose attribute 5 is "Tak" stay.
+               JK_Bibliotekax_4.Rejestr_Zapisz("ID atrybutu towaru do filtrowania dokumentów NIE posiadających pozycji z tym towarem", "5")
+               Sql("INSERT INTO cdn.DefAtrybuty VALUES (5, 'KOMPLETACJA', 'Do kompletacji', 2, 1); INSERT INTO cdn.TwrAtrybuty (TwA_TwrId, TwA_DeAId, TwA_WartoscTxt) VALUES (13, 5, 'Tak'), (11, 5, 'Nie')")
+               Program.My.MyProject.Forms.Form1.CheckBox_Ukryj_Dok_bez_poz_do_kompletacji.Checked = True
+               Assert.Equal({"RO/4/2026"}, Korzenie())
                Zamknij()
            End Sub)
-        Sql("DELETE FROM dbo.JK_DRADETRO_Kompletacja")
+        Ustawienia_Od_Nowa()
+        Sql("DELETE FROM dbo.JK_DRADETRO_Kompletacja; DELETE FROM cdn.TwrAtrybuty WHERE TwA_DeAId = 5; DELETE FROM cdn.DefAtrybuty WHERE DeA_DeAId = 5")
     End Sub
 
     <Fact>
@@ -75,7 +81,8 @@ Public Class TestyStart
         ' whose recipe takes 2 of A and 3 of B per piece (B short).
         Sql("INSERT INTO cdn.Towary (Twr_TwrId, Twr_Kod, Twr_Nazwa, Twr_Typ, Twr_Produkt) VALUES (14, 'KOMPLET', 'Komplet', 1, 1);
              INSERT INTO cdn.TwrCeny (TwC_TwrID, TwC_TwCNumer, TwC_Wartosc) VALUES (14, 1, 10);
-             INSERT INTO cdn.TwrZasoby (TwZ_TwrId, TwZ_MagId, TwZ_Ilosc) VALUES (14, 1, 5), (10, 1, 100);
+             INSERT INTO cdn.TwrZasoby (TwZ_TwrId, TwZ_MagId, TwZ_Ilosc) VALUES (14, 1, 5);
+             UPDATE cdn.TwrZasoby SET TwZ_Ilosc = 100 WHERE TwZ_TwrId = 10;
              INSERT INTO cdn.ProdReceptury (PdR_PdRId, PdR_TwrId) VALUES (102, 14);
              INSERT INTO cdn.ProdSkladniki VALUES (1003, 102, 10, 1, 2, 'szt');
              INSERT INTO cdn.TraNag (TrN_TrNID, TrN_TypDokumentu, TrN_NumerPelny, TrN_NumerString, TrN_NumerNr, TrN_DataDok, TrN_PodID, TrN_MagZrdId) VALUES (5, 308, 'RO/5/2026', 'RO', 5, localtimestamp, 1, 1);
@@ -96,7 +103,8 @@ Public Class TestyStart
                    Zamknij()
                End Sub)
         Finally
-            Sql("DELETE FROM cdn.TraElem WHERE TrE_TrEID = 51; DELETE FROM cdn.TraNag WHERE TrN_TrNID = 5; DELETE FROM cdn.TwrZasoby WHERE TwZ_TwrId IN (10, 14)")
+            Sql("DELETE FROM cdn.TraElem WHERE TrE_TrEID = 51; DELETE FROM cdn.TraNag WHERE TrN_TrNID = 5; DELETE FROM cdn.TwrZasoby WHERE TwZ_TwrId = 14; UPDATE cdn.TwrZasoby SET TwZ_Ilosc = 0 WHERE TwZ_TwrId = 10;
+                 DELETE FROM cdn.ProdSkladniki WHERE PdS_PdSId = 1003; DELETE FROM cdn.ProdReceptury WHERE PdR_PdRId = 102; DELETE FROM cdn.TwrCeny WHERE TwC_TwrID = 14; DELETE FROM cdn.Towary WHERE Twr_TwrId = 14")
         End Try
     End Sub
 
