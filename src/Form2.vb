@@ -121,7 +121,7 @@ Public Class Form2
         ' Keeps every row whose code-plus-value differs from the selected one, so all duplicates
         ' of the same attribute and text are removed together. Afterwards DGV_Map is bound to a
         ' new table.
-        Dim r() As DataRow = dt.Select(" DeA_Kod + ' ' + JK_DRADETRO_Kompletacja_OczATR_Wartosc <> '" & DGV_Map.SelectedRows(0).Cells("DGV_Map_Atr").Value & "' + ' ' + '" & DGV_Map.SelectedRows(0).Cells("DGV_Map_Mapowania").Value & "' ")
+        Dim r() As DataRow = dt.Select(" DeA_Kod + ' ' + JK_DRADETRO_Kompletacja_OczATR_Wartosc <> '" & (DGV_Map.SelectedRows(0).Cells("DGV_Map_Atr").Value & "").Replace("'", "''") & "' + ' ' + '" & (DGV_Map.SelectedRows(0).Cells("DGV_Map_Mapowania").Value & "").Replace("'", "''") & "' ")
         ' CopyToDataTable throws on an empty row set, so removing the last row is done by clearing
         ' the existing table instead.
         If r.Length > 0 Then
@@ -481,11 +481,11 @@ Public Class Form2
                     Dim Oczysz() As DataRow = dt_Oczysz.Select(" JK_DRADETRO_Kompletacja_OczATR_AtrID = " & r("Dea_DeaID"), " Wartosc_Lenght desc ")
 
                     Dim zastapiono As Boolean = False
-                    ' The array is sorted longest first, but this loop walks it from the end, so
-                    ' shorter rules are applied before longer ones. Each Replace removes every
+                    ' The array is sorted longest first and walked in that order, so a longer rule
+                    ' is applied before a shorter one inside it. Each Replace removes every
                     ' occurrence of the rule text anywhere in the value, not only at the start or
                     ' end.
-                    For i As Integer = Oczysz.Length - 1 To 0 Step -1
+                    For i As Integer = 0 To Oczysz.Length - 1
                         Dim DataRow As DataRow = Oczysz(i)
                         Wartosc = Wartosc.Replace(DataRow("JK_DRADETRO_Kompletacja_OczATR_Wartosc").ToString.Trim.ToUpper, "").Trim.ToUpper
                         ' This compares against the original trimmed, upper-cased value. A value

@@ -110,7 +110,7 @@ Partial Public Class JK_Formant_DGV_TreeView
         For Each _Row As DataGridViewRow In DGV.Rows
             _TreeStatus = _Row.Cells(TV_Col_Tree_Index).Tag
             Dim _Node As TreeNode = JK_Get_TreeNode_by_Key_FullPath(_Row.Cells(TV_Col_Key_Index).Value)
-            _Node.Checked = Not _Node.Checked
+            If Not IsNothing(_Node) Then _Node.Checked = Not _Node.Checked
         Next
         DGV.InvalidateColumn(TV_Col_Tree_Index)
 
@@ -179,7 +179,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             SendMessage(DGV.Handle, WM_SETREDRAW, False, 0)
 
             Dim _Node As TreeNode = JK_Get_TreeNode_by_Key_FullPath(DGV.SelectedRows(0).Cells(TV_Col_Key_Index).Value)
-            _Node.ExpandAll()
+            If Not IsNothing(_Node) Then _Node.ExpandAll()
             ResizeRows(-1)
 
             SendMessage(DGV.Handle, WM_SETREDRAW, True, 0)
@@ -197,7 +197,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             SendMessage(DGV.Handle, WM_SETREDRAW, False, 0)
 
             Dim _Node As TreeNode = JK_Get_TreeNode_by_Key_FullPath(DGV.SelectedRows(0).Cells(TV_Col_Key_Index).Value)
-            _Node.Collapse(False)
+            If Not IsNothing(_Node) Then _Node.Collapse(False)
             ResizeRows(-1)
 
             SendMessage(DGV.Handle, WM_SETREDRAW, True, 0)

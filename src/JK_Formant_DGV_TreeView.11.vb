@@ -40,7 +40,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                     ' gives 86 percent, so 255 * 86 / 100 = 219.3, which becomes RGB(219, 219,
                     ' 219). From level 15 the percentage is negative, and the clamps below turn
                     ' the colour black.
-                    Dim _Procent As Integer = 100 - TN.Level * 7
+                    Dim _Procent As Integer = 100 - If(IsNothing(TN), 0, TN.Level) * 7
                     Dim _RGBKolor As Color = Color.White
                     Dim R As Double = ((_RGBKolor.R) * _Procent) / 100
                     Dim G As Double = ((_RGBKolor.G) * _Procent) / 100
@@ -69,11 +69,11 @@ Partial Public Class JK_Formant_DGV_TreeView
                 ' row and the node must carry the same key.
                 Dim TV_Node As WinForms.TreeNode = JK_Get_TreeNode_by_Key_FullPath(CStr(DGV.Rows(e.RowIndex).Cells(TV_Col_Key_Index).Value))
 
-                'Oddczyteaj Tag'a
-                Dim NodeTag As NodeTag = CType(TV_Node.Tag, NodeTag)
-                Dim _Flaga As Flaga = CType(TV_Node.ImageIndex, Flaga)
-
                 If IsNothing(TV_Node) = False Then
+                    'Oddczyteaj Tag'a
+                    Dim NodeTag As NodeTag = CType(TV_Node.Tag, NodeTag)
+                    Dim _Flaga As Flaga = CType(TV_Node.ImageIndex, Flaga)
+
                     oo()
                     'Selected
                     If DGV.Rows(e.RowIndex).Selected = False Then
@@ -86,6 +86,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                         rect.Height += -2
                         Dim backBrush1 As New System.Drawing.SolidBrush(Color.White)
                         e.Graphics.FillRectangle(backBrush1, rect)
+                        backBrush1.Dispose()
                     End If
 
                     'Rysowanie ikon, rozwinięcia drzewka, i Check'owania 
@@ -209,6 +210,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                         Bck_Color = Color.Orange
                         Dim _Back_Fil As New SolidBrush(Color.Orange)
                         e.Graphics.FillRectangle(_Back_Fil, rectWypelnienie)
+                        _Back_Fil.Dispose()
                     End If
 
                     ' 0 & 4 is string concatenation giving "04". That converts to 4, which is
@@ -233,6 +235,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                     Bck_Color = Color.Orange
                     Dim _Back_Fil As New SolidBrush(Color.Orange)
                     e.Graphics.FillRectangle(_Back_Fil, rect)
+                    _Back_Fil.Dispose()
                 End If
 
                 Dim _Kolorowanie As Kolorowanie_Cell_Class = Kolorowanie_Cell(e, New Kolorowanie_Cell_Class With {._Font = e.CellStyle.Font,
@@ -282,6 +285,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                     ' painted afterwards is drawn over it.
                     WinForms.TextRenderer.DrawText(e.Graphics, "Tryb filtrowania!", _Font,
                     rect, Color.Red, Color.Transparent, CType(0 & 4, WinForms.TextFormatFlags))
+                    _Font.Dispose()
 
                 End If
             End If
@@ -385,7 +389,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                 X = JK_CRC32_Oddaj(CStr("pR1_" & DataRow_Grupy.Item("GIDNumer")))
                 TV_Node_Grupa = TV.Nodes.Add(X, DataRow_Grupy.Item("v_TwrKod"))
             Else
-                TV_Node_Grupa = TV.Nodes.Find(JK_CRC32_Oddaj("pR1_" & DataRow_Grupy.Item("GrONumer")), True).FirstOrDefault.Nodes.Add(JK_CRC32_Oddaj("GR_" & DataRow_Grupy.Item("GIDNumer")), DataRow_Grupy.Item("v_TwrKod"))
+                TV_Node_Grupa = TV.Nodes.Find(JK_CRC32_Oddaj("pR1_" & DataRow_Grupy.Item("GrONumer")), True).FirstOrDefault.Nodes.Add(JK_CRC32_Oddaj("pR1_" & DataRow_Grupy.Item("GIDNumer")), DataRow_Grupy.Item("v_TwrKod"))
             End If
 
             ' The Tag holds the row type, the source DataRow and True. ImageIndex is 1 for pR1
@@ -399,7 +403,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             Dim dr() As DataRow = Tabela_Towary_Zrodlo.Select(" Twr_TwGGIDNumer = " & DataRow_Grupy.Item("GIDNumer") & " ", "v_TwrKod")
             For Each dr1 As DataRow In dr
 
-                TV_Node_Grupa = TV.Nodes.Find(JK_CRC32_Oddaj("pR1_" & DataRow_Grupy.Item("GIDNumer")), True).FirstOrDefault.Nodes.Add(JK_CRC32_Oddaj("pR2_" & DataRow_Grupy.Item("GIDNumer")), dr1.Item("v_TwrKod"))
+                TV_Node_Grupa = TV.Nodes.Find(JK_CRC32_Oddaj("pR1_" & DataRow_Grupy.Item("GIDNumer")), True).FirstOrDefault.Nodes.Add(JK_CRC32_Oddaj("pR2_" & dr1.Item("Twr_TwrID")), dr1.Item("v_TwrKod"))
 
                 TV_Node_Grupa.Tag = New Object() {"pR2", dr1, True}
                 TV_Node_Grupa.ImageIndex = IIf(TV_Node_Grupa.Tag(0) = "pR1", 1, 0)

@@ -210,7 +210,7 @@ Partial Public Class JK_Formant_DGV_TreeView
 
             ' For attribute-based recipes a component is filtered only if it carries the 'Tak'
             ' attribute. It is then kept only when every attribute of the document element has a
-            ' mapping row for this component. Any database error drops the node.
+            ' mapping row for this component. A database error is shown and drops the node.
             If pRec_oparta_o_Atr Then 'Dla receptur opartych o atrybuty
                 If _Tre_TreID <> -1 Then
                     Try
@@ -233,6 +233,7 @@ Partial Public Class JK_Formant_DGV_TreeView
 
                     Catch ex As Exception
                         Dodaj_Wezel = False
+                        JK_Komunikat_Blad()
 
                     End Try
                 End If

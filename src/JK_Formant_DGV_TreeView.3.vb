@@ -28,6 +28,9 @@ Partial Public Class JK_Formant_DGV_TreeView
                 ' session holds a parent together with its children. Each ticked entry gets its
                 ' own key, and it is added to pSesje so the caller can find the rows.
                 dt = Format(Now, "yyyy-MM-dd HH:mm:ss-fffff")
+                Do While pSesje.Contains(dt)
+                    dt = Format(Now, "yyyy-MM-dd HH:mm:ss-fffff")
+                Loop
                 pSesje.Add(dt)
 
                 L = "'" & Replace(My.User.Name, "'", "''") & "','" & dt & "','" & Replace(k2.Name, "'", "''") & "',"

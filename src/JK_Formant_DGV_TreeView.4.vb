@@ -32,8 +32,12 @@ Partial Public Class JK_Formant_DGV_TreeView
             bTWR_NodeTag = bTWR_TreeNode.Tag
             Dim bTWR_GV_RowRef As DataGridViewRow = DGV.Rows.Item(bTWR_NodeTag._DGV_RowIndex)
             ' The stamp has five fractional-second digits. It ties the node's row, its child rows
-            ' and their attributes together as one session.
+            ' and their attributes together as one session; a stamp already given in this batch is
+            ' taken again once the clock has moved on.
             Dim bSesjaTime As String = Format(Now, "yyyy-MM-dd HH:mm:ss-fffff")
+            Do While pSesje.Contains(bSesjaTime)
+                bSesjaTime = Format(Now, "yyyy-MM-dd HH:mm:ss-fffff")
+            Loop
             pSesje.Add(bSesjaTime)
             ' The value list is positional, so its order must follow the columns in pKol. Every
             ' text value has its single quotes doubled.

@@ -120,6 +120,9 @@ Partial Public Class JK_Formant_DGV_TreeView
                 JK_LastCharf()
             End If
 
+            If sender.text <> "Etykieta (ilość x 1)" And sender.text <> "Etykieta (ilość wymagana)" Then
+                frm = Drukuj_Raport(JK_LastChar(My.Application.Info.DirectoryPath, "\") & Tag.File_RPT, Where, Tag.Param_Array, False, False)
+            End If
 
             Try
                 frm.Focus()
@@ -138,15 +141,14 @@ Partial Public Class JK_Formant_DGV_TreeView
         For Each EtyRow As TreeView_CheckedRows_Class.TreeView_CheckedRow In pCheckedRows.TreeView_CheckedRows
             Dim wynik As String
             ' The template is read again for each row, because the replacements change the text in
-            ' place.
-            Dim R1 As New System.IO.StreamReader(_EtykietaPath)
+            ' place. A relative path is taken from the program's folder.
+            Dim R1 As New System.IO.StreamReader(System.IO.Path.Combine(My.Application.Info.DirectoryPath, _EtykietaPath))
 
             wynik = R1.ReadToEnd
 
             R1.Close()
 
-            ' Any failure while filling the template is swallowed, and the label is still written
-            ' with the replacements already made.
+            ' A failure while filling the template is shown, and that row gets no label.
             Try
                 wynik = Replace(wynik, "@@crc@@", "" & CType(EtyRow.CurrentNode.Tag, NodeTag)._Key_CRC & "")
 
@@ -216,17 +218,20 @@ Partial Public Class JK_Formant_DGV_TreeView
                 JK_LastCharf()
             Catch
                 JK_LastCharf()
+                JK_Komunikat_Blad()
+                Continue For
             End Try
 
             Dim IsOk As Boolean = False
 
-            ' Retries without limit until the temporary file can be created and written.
+            ' When the temporary file cannot be created or written, the error is shown and
+            ' printing stops.
             Do While IsOk = False
                 Try
                     Dim fs As System.IO.FileStream
-                    ' Every label uses the same temporary file name, so each row overwrites the
-                    ' previous label file.
-                    fs = System.IO.File.Create(TempPath & "etykieta.rtf")
+                    ' Each row has its own temporary file, named after its key, so a row never
+                    ' overwrites a label that is still being printed.
+                    fs = System.IO.File.Create(TempPath & "etykieta" & CType(EtyRow.CurrentNode.Tag, NodeTag)._Key_CRC & ".rtf")
 
                     ' Written as windows-1252 bytes rather than the default UTF-16 string
                     ' encoding.
@@ -236,6 +241,8 @@ Partial Public Class JK_Formant_DGV_TreeView
                     fs.Close()
                     IsOk = True
                 Catch ex As Exception
+                    JK_Komunikat_Blad()
+                    Exit Sub
                 End Try
             Loop
 
@@ -244,7 +251,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             Try
                 ' Prints the file through write.exe /pt on the printer named in the registry. Only
                 ' the file path is quoted.
-                Dim Start As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo("cmd", "/c  write.exe /pt """ & TempPath & "etykieta.rtf" & """ " & _Write_Path)
+                Dim Start As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo("cmd", "/c  write.exe /pt """ & TempPath & "etykieta" & CType(EtyRow.CurrentNode.Tag, NodeTag)._Key_CRC & ".rtf" & """ " & _Write_Path)
                 Start.RedirectStandardOutput = True
                 Start.UseShellExecute = False
                 Start.CreateNoWindow = True

@@ -435,7 +435,7 @@ Partial Public Class JK_Formant_DGV_TreeView
         '________________________________
 
         '________________________________
-        DGV.Columns(i).Visible = IIf(JK_Rejestry.Rejestr_OdczytajPath_DopiszJakNieMa("Ustawienia DGV", DGV.Name & "_" & DGV.Columns(i).Name & "_Visible", "1").ToString = "1", True, False)
+        DGV.Columns(i).Visible = _czy_Kolumna_FOTO AndAlso IIf(JK_Rejestry.Rejestr_OdczytajPath_DopiszJakNieMa("Ustawienia DGV", DGV.Name & "_" & DGV.Columns(i).Name & "_Visible", "1").ToString = "1", True, False)
         '_____________________________________________
         _Kolumny.AddNew(New KolumnyClass.Kolumna With {.HeaderText = DGV.Columns(i).HeaderText,
                                                        .Name = DGV.Columns(i).Name,

@@ -147,6 +147,7 @@ Public Class JK_Get_Foto_from_mySQL_http
         Try
             p_Status_Bar_Item.ForeColor = Color.Black
             p_Status_Bar_Item.Text = "Pobieranie zdjęć" & ControlChars.CrLf & "oczekiwanie..."
+            If Not IsNothing(e.Error) Then p_Status_Bar_Item.ForeColor = Color.Red : p_Status_Bar_Item.Text = "Pobieranie zdjęć" & ControlChars.CrLf & e.Error.Message
             Application.DoEvents()
         Catch ex As Exception
             JK_Komunikat_Blad()
@@ -172,6 +173,7 @@ Public Class JK_Get_Foto_from_mySQL_http
         Dim xDATA_TABLE As System.Data.DataTable = Tabela_Select_MySQL("order_id", "wp_woocommerce_order_items", "", "order_id desc limit " & p_Last_n_Foto_from_mySQL)
         If Not IsNothing(xDATA_TABLE) Then
             For Each xRECORD As DataRow In xDATA_TABLE.Rows
+                If Pobieranie_Foto_BackgroundWorker.CancellationPending Then e.Cancel = True : Exit Sub
                 Dim _order_id As String = xRECORD("order_id")
                 'Metaboxes
                 xSELECT = ""
@@ -250,6 +252,7 @@ Public Class JK_Get_Foto_from_mySQL_http
                 Return JK_LastChar(_Path, "\") & _Nazwa
             End If
             Dim _webClient As System.Net.WebClient = New System.Net.WebClient()
+            AddHandler _webClient.DownloadFileCompleted, Sub() _webClient.Dispose()
             ' This sets the protocol for the whole process, so every later connection is limited
             ' to TLS 1.2.
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12

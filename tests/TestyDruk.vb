@@ -26,6 +26,13 @@ Public Class TestyDruk
                ' The tree was read again: the codes show in the order's row.
                Assert.Equal("Wydr", Wiersz(Wezel("RO/4/2026")).Cells("Column_StatusKody").Value)
                _Raport.Close()
+               ' With nothing ticked the clicked order is printed.
+               Drzewo().Button_UnCheckAll.PerformClick()
+               Klik(Drzewo().DGV, Drzewo().DGV.Columns("Column_Nazwa").Index, Wiersz(Wezel("RO/4/2026")).Index)
+               Drzewo().Button_Drukuj.PerformClick()
+               _Raport = Application.OpenForms.OfType(Of JK_Bibliotekax_4.JK_Drukuj).Single
+               Assert.Equal("{TraNag.TrN_TrNID}=4", _Raport.Formula)
+               _Raport.Close()
                Zamknij()
            End Sub)
         Sql("DELETE FROM dbo.JK_DRADETRO_Kompletacja")
@@ -33,8 +40,10 @@ Public Class TestyDruk
 
     <Fact>
     Public Sub Etykiety_po_sztuce_i_w_wymaganej_ilosci()
-        Dim _Szablon As String = IO.Path.Combine(Environment.CurrentDirectory, "JK_ETYKIETY")
+        ' The label folder setting is relative: it is taken from the program's folder, not the current one.
+        Dim _Szablon As String = IO.Path.Combine(JK_DRADETRO_Kompletacja.My.MyProject.Application.Info.DirectoryPath, "JK_ETYKIETY")
         Dim _Drukarka As String = IO.Path.Combine(IO.Path.GetTempPath, "jk_testy_drukarka")
+        Dim _Zablokowany As String = IO.Path.Combine(IO.Path.GetTempPath, "etykieta")
         IO.Directory.CreateDirectory(_Szablon)
         IO.File.WriteAllText(IO.Path.Combine(_Szablon, "ETYKIETA.RTF"), "K=@@k@@;N=@@n@@;EAN=@@ean@@;KAT=@@kat@@;IL=@@ilosc@@;ZAM=@@nrZam@@;DOK=@@dok@@;ATR=@@atrPoz_KOLOR@@;X=@@nieznane@@;KOD=1234567890128")
         If IO.Directory.Exists(_Drukarka) Then IO.Directory.Delete(_Drukarka, True)
@@ -60,9 +69,24 @@ Public Class TestyDruk
                    ' The required quantity: 3 of the line; the order has none, so one.
                    _Menu.First(Function(p) p.Text = "Etykieta (ilość wymagana)").PerformClick()
                    Assert.Equal(2 + 4, IO.File.ReadAllLines(IO.Path.Combine(_Drukarka, "drukarka.log")).Length)
+                   ' A label file that can't be written (a folder in its place) is reported and printing stops there.
+                   IO.File.Delete(_Zablokowany & _Zestaw.Name & ".rtf")
+                   IO.Directory.CreateDirectory(_Zablokowany & _Zestaw.Name & ".rtf")
+                   Dim _Blad As Boolean = False
+                   Gdy_Otwarte("JK_Komunikat", Sub(f)
+                                                   _Blad = True
+                                                   CType(f.Controls.Find("Button1", True)(0), Button).PerformClick()
+                                               End Sub)
+                   _Menu.First(Function(p) p.Text = "Etykieta (ilość x 1)").PerformClick()
+                   Assert.True(_Blad)
+                   Assert.Equal(2 + 4 + 1, IO.File.ReadAllLines(IO.Path.Combine(_Drukarka, "drukarka.log")).Length)
                    Zamknij()
                End Sub)
         Finally
+            IO.Directory.Delete(_Szablon, True)
+            For Each _Folder In IO.Directory.GetDirectories(IO.Path.GetTempPath, "etykieta*.rtf")
+                IO.Directory.Delete(_Folder)
+            Next
             Ustawienia_Od_Nowa()
             Sql("UPDATE cdn.TraElem SET TrE_IloscJM = 1 WHERE TrE_TrEID = 41; DELETE FROM cdn.TraElemAtr WHERE TrA_TrAId = 2")
         End Try

@@ -326,7 +326,8 @@ Public Class TestyDrzewo
         Next
         Dim _Png As New IO.MemoryStream
         Call New Bitmap(8, 8).Save(_Png, Imaging.ImageFormat.Png)
-        Sql("INSERT INTO cdn.DaneBinarne VALUES (1, @p0); INSERT INTO cdn.TwrAtrybuty (TwA_TwrId, TwA_DeAId, TwA_DABID) VALUES (11, 0, 1)", _Png.ToArray)
+        ' Goods 11 also holds other binary data, under attribute 9.
+        Sql("INSERT INTO cdn.DaneBinarne VALUES (1, @p0), (2, @p1); INSERT INTO cdn.TwrAtrybuty (TwA_TwrId, TwA_DeAId, TwA_DABID) VALUES (11, 0, 1), (11, 9, 2)", _Png.ToArray, New Byte() {1, 2, 3})
         Try
             UI(Sub()
                    ' Without photo folders the row's own picture shows.
@@ -334,6 +335,9 @@ Public Class TestyDrzewo
                    Drzewo().Button_ExpandAll.PerformClick()
                    Drzewo().DGV.CurrentCell = Wiersz(Wezel("RO/2/2026").Nodes(0)).Cells("Column_Nazwa")
                    Assert.Single(Drzewo().FlowLayoutPanel_Zdjecia.Controls)
+                   ' The recipe component shows once, with its photo.
+                   Dim _SklA As TreeNode = Wezel("RO/4/2026").Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "[TP] SKL_A")
+                   Assert.Equal(_Png.ToArray, Wiersz(_SklA).Cells("Column_Foto").Value)
                    JK_Bibliotekax_4.Rejestr_Zapisz("Czy pokazywać zdjęcia zapisane w folderze <Tak/Nie>", "Tak")
                    JK_Bibliotekax_4.Rejestr_Zapisz("Ścieżka do folderu zdjęć", _Folder)
                    JK_Bibliotekax_4.Rejestr_Zapisz("Oczyszczanie numeru obcego (numer zamówienia:^nr zam.^zamówienie id^...)", "numer zamówienia:^nr zam.")
@@ -352,7 +356,7 @@ Public Class TestyDrzewo
                End Sub)
         Finally
             Ustawienia_Od_Nowa()
-            Sql("DELETE FROM cdn.TwrAtrybuty WHERE TwA_DeAId = 0; DELETE FROM cdn.DaneBinarne")
+            Sql("DELETE FROM cdn.TwrAtrybuty WHERE TwA_DeAId IN (0, 9); DELETE FROM cdn.DaneBinarne")
         End Try
     End Sub
 

@@ -20,7 +20,8 @@ Public Class TestyForm2
 
     <Fact>
     Public Sub Reguly_oczyszczania_wartosci_atrybutu()
-        Sql("INSERT INTO cdn.TraElemAtr VALUES (3, 21, 1, 'KOLOR', 'Kolor: ZIELONY-X')")
+        ' The value holds an apostrophe, so one rule does too.
+        Sql("INSERT INTO cdn.TraElemAtr VALUES (3, 21, 1, 'KOLOR', 'Kolor'' ZIELONY-X')")
         Try
             UI(Sub()
                    JK_Bibliotekax_4.Rejestr_Zapisz("Lista atrybutów mapujących towar dla receptury (Atr1;Atr2;Atr3)", "KOLOR;MATERIAL")
@@ -28,24 +29,24 @@ Public Class TestyForm2
                    ' Only listed attributes with values are offered.
                    Assert.Equal({"[KOLOR] Kolor"}, Teksty(_F.DGV_Atr, "DGV_Atr_KodNazwa"))
                    Wybierz(_F.DGV_Atr, "DGV_Atr_KodNazwa", "[KOLOR] Kolor")
-                   Assert.Equal({"czerwony", "Kolor: ZIELONY-X"}, Teksty(_F.DGV_Atr_Wart, "DGV_Atr_Wart_Wartosc"))
-                   Wybierz(_F.DGV_Atr_Wart, "DGV_Atr_Wart_Wartosc", "Kolor: ZIELONY-X")
+                   Assert.Equal({"czerwony", "Kolor' ZIELONY-X"}, Teksty(_F.DGV_Atr_Wart, "DGV_Atr_Wart_Wartosc"))
+                   Wybierz(_F.DGV_Atr_Wart, "DGV_Atr_Wart_Wartosc", "Kolor' ZIELONY-X")
                    ' The sliders cut 7 characters on the left and 2 on the right.
                    _F.TrackBar1.Value = 7
                    _F.TrackBar2.Value = 2
-                   Assert.Equal({"Kolor: ", "ZIELONY", "-X"}, {_F.TextBox_Lewy.Text, _F.TextBox_Center.Text, _F.TextBox_Prawy.Text})
+                   Assert.Equal({"Kolor' ", "ZIELONY", "-X"}, {_F.TextBox_Lewy.Text, _F.TextBox_Center.Text, _F.TextBox_Prawy.Text})
                    _F.Button_Dodaj.PerformClick()
                    _F.Button_Dodaj.PerformClick()
-                   Assert.Equal({"Kolor:", "-X", "Kolor:", "-X"}, Teksty(_F.DGV_Map, "DGV_Map_Mapowania"))
+                   Assert.Equal({"Kolor'", "-X", "Kolor'", "-X"}, Teksty(_F.DGV_Map, "DGV_Map_Mapowania"))
                    ' Remove takes every repeat of the selected rule.
                    Wybierz(_F.DGV_Map, "DGV_Map_Mapowania", "-X")
                    _F.Button_Usun.PerformClick()
-                   Assert.Equal({"Kolor:", "Kolor:"}, Teksty(_F.DGV_Map, "DGV_Map_Mapowania"))
+                   Assert.Equal({"Kolor'", "Kolor'"}, Teksty(_F.DGV_Map, "DGV_Map_Mapowania"))
                    _F.TabControl1.SelectedIndex = 1
-                   Assert.Equal(2L, Wartosc("SELECT count(*) FROM dbo.JK_DRADETRO_Kompletacja_OczATR WHERE JK_DRADETRO_Kompletacja_OczATR_Wartosc = 'Kolor:'"))
+                   Assert.Equal(2L, Wartosc("SELECT count(*) FROM dbo.JK_DRADETRO_Kompletacja_OczATR WHERE JK_DRADETRO_Kompletacja_OczATR_Wartosc = 'Kolor'''"))
                    ' Closing saves the rules changed since.
                    _F.TabControl1.SelectedIndex = 0
-                   Wybierz(_F.DGV_Map, "DGV_Map_Mapowania", "Kolor:")
+                   Wybierz(_F.DGV_Map, "DGV_Map_Mapowania", "Kolor'")
                    _F.Button_Usun.PerformClick()
                    _F.Close()
                    Assert.Equal(0L, Wartosc("SELECT count(*) FROM dbo.JK_DRADETRO_Kompletacja_OczATR"))
@@ -64,13 +65,14 @@ Public Class TestyForm2
             UI(Sub()
                    JK_Bibliotekax_4.Rejestr_Zapisz("Lista atrybutów mapujących towar dla receptury (Atr1;Atr2;Atr3)", "KOLOR")
                    Dim _F As Program.Form2 = Otworz_Form2()
-                   Sql("INSERT INTO dbo.JK_DRADETRO_Kompletacja_OczATR (JK_DRADETRO_Kompletacja_OczATR_AtrID, JK_DRADETRO_Kompletacja_OczATR_Wartosc) VALUES (1, 'Kolor:')")
+                   Sql("INSERT INTO dbo.JK_DRADETRO_Kompletacja_OczATR (JK_DRADETRO_Kompletacja_OczATR_AtrID, JK_DRADETRO_Kompletacja_OczATR_Wartosc) VALUES (1, 'Kolor:'), (1, 'r:')")
                    _F.TabControl1.SelectedIndex = 1
                    Application.DoEvents()
                    ' The goods show as soon as the tab opens: each row holds code, EAN and catalogue number, three lines.
                    Assert.All(_F.DGV_Towary.Rows.Cast(Of DataGridViewRow), Sub(w) Assert.True(w.Height >= 3 * _F.DGV_Towary.Font.Height))
                    Wybierz(_F.DGV_Mapowanie_Atrybuty, "DGV_Mapowanie_Atrybuty_Atr", "[KOLOR] Kolor")
-                   ' Cleaned values only are offered, until the uncleaned ones are asked for too.
+                   ' Cleaned values only are offered, until the uncleaned ones are asked for too. The longer rule goes
+                   ' first: "r:" inside "Kolor:" is not taken out before it.
                    Assert.Equal({"ZIELONY-X"}, Teksty(_F.DGV_Mapowanie_AtrybutyWartosci, "DGV_Mapowanie_AtrybutyWartosci_Wart"))
                    _F.CheckBox_NieOczyszczone.Checked = True
                    Assert.Equal({"CZERWONY", "KOLOR: ZIELONY-X", "ZIELONY-X"}, Teksty(_F.DGV_Mapowanie_AtrybutyWartosci, "DGV_Mapowanie_AtrybutyWartosci_Wart").OrderBy(Function(t) t).ToArray)
