@@ -101,7 +101,7 @@ Partial Public Class JK_Formant_DGV_TreeView
         Dim _Node As TreeNode = JK_Get_TreeNode_by_Key_FullPath(DGV.SelectedRows(0).Cells(TV_Col_Key_Index).Value)
         If IsNothing(_Node) Then Exit Sub
         If _pokazywac_zdjecia_zapisane_w_folderze Then
-            Dim _Numer As String = CType(TreeView_Oddaj_TopNode1(_Node).Tag, NodeTag)._DataRowView("v_NrZamowienia") & ""
+            Dim _Numer As String = CType(TreeView_Oddaj_TopNode(_Node).Tag, NodeTag)._DataRowView("v_NrZamowienia") & ""
             For Each _Fraza As String In Oczyszczanie_TrN_NumerObcy
                 If _Fraza <> "" Then _Numer = Replace(_Numer, _Fraza, "", Compare:=CompareMethod.Text)
             Next

@@ -31,7 +31,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                 Drukuj_Etykiety(Tag.File_RPT.ToUpper, TreeViewCheckedRows, False)
             Else
                 If Tag.File_RPT.ToUpper = "ZapotrzebowanieRO1.RPT".ToUpper Then
-                    dddd1(ZamowieniaList, TreeViewCheckedRows)
+                    Wypelnij_Wydr_Zaznaczone(ZamowieniaList, TreeViewCheckedRows)
 
                     Dim Zamowienia As String = ""
                     For Each Zamowienie As String In ZamowieniaList

@@ -129,24 +129,24 @@ Partial Public Class JK_Formant_DGV_TreeView
         ' Cleared first so rows from an earlier call are not returned. If no node is checked, the
         ' result is Nothing.
         TreeView_CheckedRows = Nothing
-        TreeView_GetCheckedRows1(TV.Nodes)
+        TreeView_GetCheckedRows(TV.Nodes)
         Return TreeView_CheckedRows
 
     End Function
     '----------------------------------------------------------------------------------------
-    Private Function TreeView_Oddaj_TopNode1(ByVal _Node As TreeNode) As TreeNode
+    Private Function TreeView_Oddaj_TopNode(ByVal _Node As TreeNode) As TreeNode
 
         Dim Result As TreeNode = _Node
 
         If Not IsNothing(_Node.Parent) Then
-            Result = TreeView_Oddaj_TopNode1(_Node.Parent)
+            Result = TreeView_Oddaj_TopNode(_Node.Parent)
         End If
 
         Return Result
 
     End Function
     '----------------------------------------------------------------------------------------
-    Private Sub TreeView_GetCheckedRows1(ByVal _Nodes As TreeNodeCollection)
+    Private Sub TreeView_GetCheckedRows(ByVal _Nodes As TreeNodeCollection)
 
         ' Depth-first, parent before children. Children are visited even when their parent is
         ' unchecked, so a checked node under an unchecked one is still collected.
@@ -155,7 +155,7 @@ Partial Public Class JK_Formant_DGV_TreeView
 
                 ' The top node is the root of the checked node's branch; a root node is its own
                 ' top node.
-                Dim vv_TopNode As TreeNode = TreeView_Oddaj_TopNode1(_Node)
+                Dim vv_TopNode As TreeNode = TreeView_Oddaj_TopNode(_Node)
                 Dim vv_TopTag As NodeTag = vv_TopNode.Tag
                 Dim vv_CurrentTag As NodeTag = _Node.Tag
                 ' -1 marks a row whose table has no v_MagazynID column.
@@ -183,7 +183,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             End If
 
 
-            TreeView_GetCheckedRows1(_Node.Nodes)
+            TreeView_GetCheckedRows(_Node.Nodes)
         Next
 
     End Sub

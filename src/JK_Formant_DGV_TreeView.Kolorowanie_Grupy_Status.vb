@@ -51,8 +51,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                     If R < 0 Then R = 0
                     If G < 0 Then G = 0
                     If B < 0 Then B = 0
-                    Dim Koloru_2 = Color.FromArgb(CInt(Int(R)), CInt(Int(G)), CInt(Int(B)))
-                    e.CellStyle.BackColor = Koloru_2
+                    e.CellStyle.BackColor = Color.FromArgb(CInt(Int(R)), CInt(Int(G)), CInt(Int(B)))
                 End If
             End If
 
@@ -63,7 +62,7 @@ Partial Public Class JK_Formant_DGV_TreeView
 
             If e.ColumnIndex = 0 Then
 
-                Dim Liczba_Ikon_w_Nodzie As Integer = 0
+                Dim Szerokosc_Ikon_w_Nodzie As Integer = 0
 
                 ' The tree node is looked up through the key stored in the key column, so the grid
                 ' row and the node must carry the same key.
@@ -125,9 +124,8 @@ Partial Public Class JK_Formant_DGV_TreeView
                             e.Graphics.DrawImage(_Puste_32x32, rect)
                         End If
 
-                        ' This counter holds pixels used so far, not a number of icons. Each later
-                        ' element is placed after it.
-                        Liczba_Ikon_w_Nodzie += ImageSize
+                        ' The width used so far; each later element is placed after it.
+                        Szerokosc_Ikon_w_Nodzie += ImageSize
                     End If
 
                     If _czy_Tryb_Filtrowania = False Then
@@ -136,7 +134,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                         Dim rectTree As Rectangle = e.CellBounds
                         ' The expand marker goes after the icon width plus the level indent. For
                         ' example, level 1 with 16 px icons puts it at 16 + 16 = 32 px.
-                        rectTree.X += Liczba_Ikon_w_Nodzie + TV_Node.Level * ImageSize
+                        rectTree.X += Szerokosc_Ikon_w_Nodzie + TV_Node.Level * ImageSize
                         rectTree.Width = ImageSize
                         rectTree.Height = ImageSize
                         If DGV.Rows(e.RowIndex).Height > ImageSize Then rectTree.Y += (DGV.Rows(e.RowIndex).Height \ 2) - (ImageSize \ 2)
@@ -149,7 +147,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                                 e.Graphics.DrawImage(_Tree_Plus_32x32, rectTree)
                             End If
 
-                            Liczba_Ikon_w_Nodzie += ImageSize
+                            Szerokosc_Ikon_w_Nodzie += ImageSize
                         End If
                     End If
 
@@ -165,7 +163,7 @@ Partial Public Class JK_Formant_DGV_TreeView
 
                             Dim rectDaneCB As Rectangle = e.CellBounds
                             If _czy_Tryb_Filtrowania = False Then
-                                rectDaneCB.X += Liczba_Ikon_w_Nodzie + TV_Node.Level * ImageSize
+                                rectDaneCB.X += Szerokosc_Ikon_w_Nodzie + TV_Node.Level * ImageSize
                             Else
                                 ' In filtering mode the checkbox sits one icon width from the cell
                                 ' edge, with no indent.
@@ -180,24 +178,24 @@ Partial Public Class JK_Formant_DGV_TreeView
                                 e.Graphics.DrawImage(_CheckBox_UnChecked_16x16, rectDaneCB)
                             End If
 
-                            Liczba_Ikon_w_Nodzie += ImageSize
+                            Szerokosc_Ikon_w_Nodzie += ImageSize
                         End If
                     End If
 
                     Dim rectDane As Rectangle = e.CellBounds
                     If _czy_Tryb_Filtrowania = False Then
-                        rectDane.X += Liczba_Ikon_w_Nodzie + TV_Node.Level * ImageSize
+                        rectDane.X += Szerokosc_Ikon_w_Nodzie + TV_Node.Level * ImageSize
                     Else
-                        rectDane.X += Liczba_Ikon_w_Nodzie
+                        rectDane.X += Szerokosc_Ikon_w_Nodzie
                     End If
 
                     rectDane.Width = e.CellBounds.Width - 2
 
                     Dim rectWypelnienie As Rectangle = e.CellBounds
                     If _czy_Tryb_Filtrowania = False Then
-                        rectWypelnienie.X += Liczba_Ikon_w_Nodzie + TV_Node.Level * ImageSize
+                        rectWypelnienie.X += Szerokosc_Ikon_w_Nodzie + TV_Node.Level * ImageSize
                     Else
-                        rectWypelnienie.X += 0 + Liczba_Ikon_w_Nodzie
+                        rectWypelnienie.X += 0 + Szerokosc_Ikon_w_Nodzie
                     End If
                     rectWypelnienie.Height += -1
                     ' The width shrinks by the offset added to X plus 1 px. For example, a 200 px
@@ -305,7 +303,6 @@ Partial Public Class JK_Formant_DGV_TreeView
 
         Select Case DGV.Columns(e.ColumnIndex).Name
             Case "Column_TreeView"
-                Dim _Zapotrzebowanie As Double = 0
                 ' Both cells must hold a value before comparing. A row is red when the required
                 ' quantity is greater than the available quantity.
                 If IsNothing(DGV.Rows(e.RowIndex).Cells("Column_Wymagane").Value) = False And IsNothing(DGV.Rows(e.RowIndex).Cells("Column_Dostepne").Value) = False Then
@@ -316,7 +313,6 @@ Partial Public Class JK_Formant_DGV_TreeView
                 _Kolorowanie_Cell._TextFormatFlags = CType(0 & 4, WinForms.TextFormatFlags)
 
             Case "Column_Dostepne"
-                Dim _Dostepne As Double = 0
                 If IsNothing(DGV.Rows(e.RowIndex).Cells("Column_Wymagane").Value) = False And IsNothing(DGV.Rows(e.RowIndex).Cells("Column_Dostepne").Value) = False Then
                     If DGV.Rows(e.RowIndex).Cells("Column_Wymagane").Value > DGV.Rows(e.RowIndex).Cells("Column_Dostepne").Value Then
                         _Kolorowanie_Cell._ForeColor = Color.Red
@@ -382,12 +378,10 @@ Partial Public Class JK_Formant_DGV_TreeView
                                                  "v_TwrKod", False, 0)
 
         For Each DataRow_Grupy As DataRow In Tabela_Grupy_Zrodlo.Rows 'Wstawienie Node do TreeView
-            Dim X As Object
             If DataRow_Grupy.Item("Poziom") = 0 Then
                 ' Node keys are the CRC32 of a prefix plus an id. Every lookup must build the same
                 ' string, for example "pR1_" & GIDNumer.
-                X = JK_CRC32_Oddaj(CStr("pR1_" & DataRow_Grupy.Item("GIDNumer")))
-                TV_Node_Grupa = TV.Nodes.Add(X, DataRow_Grupy.Item("v_TwrKod"))
+                TV_Node_Grupa = TV.Nodes.Add(JK_CRC32_Oddaj(CStr("pR1_" & DataRow_Grupy.Item("GIDNumer"))), DataRow_Grupy.Item("v_TwrKod"))
             Else
                 TV_Node_Grupa = TV.Nodes.Find(JK_CRC32_Oddaj("pR1_" & DataRow_Grupy.Item("GrONumer")), True).FirstOrDefault.Nodes.Add(JK_CRC32_Oddaj("pR1_" & DataRow_Grupy.Item("GIDNumer")), DataRow_Grupy.Item("v_TwrKod"))
             End If

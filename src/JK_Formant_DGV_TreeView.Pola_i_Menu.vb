@@ -22,10 +22,8 @@ Partial Public Class JK_Formant_DGV_TreeView
     Private Pokazuj_Atrybuty_Towaru As Boolean = True
     Private GrupujAtrybuty As Boolean = False
     Private TV_Col_Tree_Index As Integer = 0
-    Private TV_Col_Path_Index1 As Integer = 0
     Private TV_Col_Key_Index As Integer = 0
     Private TV_Col_Key_Index_CRC As Integer = 0
-    Private TV_Col_Path_Key_IndexQQQ1 As Integer = 0
     Private DGV_Col_FOTO_Index As Integer = 0
     Private _Path_To_Foto As String = ""
     Private Oczyszczanie_TrN_NumerObcy As String() = {}
@@ -63,7 +61,7 @@ Partial Public Class JK_Formant_DGV_TreeView
 
     Dim pTab2_0 As New DataTable
     Dim pTElem_Time As Date = "1799-01-01"
-    Dim pT_JK_DRADETRO_Kompletacja_Tim As Date = "1799-01-01"
+    Dim pT_JK_DRADETRO_Kompletacja_Time As Date = "1799-01-01"
     Dim pTab2_0_View As New DataView
 
 #End Region
@@ -292,8 +290,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             ' on the header row clears all three.
             _Current_Cell = DGV.Rows(e.RowIndex).Cells(e.ColumnIndex)
             _Current_DGV_Row = DGV.Rows(e.RowIndex)
-            Dim _aa As TreeNode = JK_Get_TreeNode_by_Key_FullPath(DGV.Rows(e.RowIndex).Cells(TV_Col_Key_Index).Value)
-            _Current_TreeNode = _aa
+            _Current_TreeNode = JK_Get_TreeNode_by_Key_FullPath(DGV.Rows(e.RowIndex).Cells(TV_Col_Key_Index).Value)
         Else
             _Current_Cell = Nothing
             _Current_DGV_Row = Nothing

@@ -7,7 +7,7 @@ Partial Public Class JK_Formant_DGV_TreeView
     ''' Writes one printout row per ticked tree entry, plus one row for each of its direct child
     ''' nodes.
     ''' </summary>
-    Private Sub dddd(ByRef pSesje As ArrayList)
+    Private Sub Wypelnij_Wydr_Wiersze_DGV(ByRef pSesje As ArrayList)
         Dim L As String = ""
         Dim k As NodeTag
         Dim ntr As TreeNode

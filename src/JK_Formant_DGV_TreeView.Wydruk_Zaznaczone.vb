@@ -20,7 +20,7 @@ Partial Public Class JK_Formant_DGV_TreeView
     ''' Fills the print table with the checked nodes and their child rows. It adds one session stamp
     ''' to pSesje for each checked node.
     ''' </summary>
-    Private Sub dddd1(ByRef pSesje As ArrayList, ByVal pCheckedRows As TreeView_CheckedRows_Class)
+    Private Sub Wypelnij_Wydr_Zaznaczone(ByRef pSesje As ArrayList, ByVal pCheckedRows As TreeView_CheckedRows_Class)
         ' Clears only this user's earlier rows, so the table holds just the current batch for the
         ' sheet.
         Tabela_WykonajPolecenie("delete from JK_DRADETRO_Kompletacja_Wydr where  JK_DRADETRO_Kompletacja_Wydr_User =  '" & Replace(My.User.Name, "'", "''") & "'", False, 0)
@@ -51,9 +51,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             ' A checked node writes its own grid index twice. Child rows write the parent's index
             ' first and then their own.
             bSQL1 &= bTWR_NodeTag._DGV_RowIndex & "," & bTWR_NodeTag._DGV_RowIndex & ","
-            Dim bKom98 As String = (bTWR_GV_RowRef.Cells("Column_Kod").Value & "").replace("'", "''")
-            Dim bKom99 As String = (bTWR_GV_RowRef.Cells("Column_Nazwa").Value & "").replace("'", "''")
-            bSQL1 &= "'" & bKom98 & "','" & bKom99 & "',"
+            bSQL1 &= "'" & (bTWR_GV_RowRef.Cells("Column_Kod").Value & "").replace("'", "''") & "','" & (bTWR_GV_RowRef.Cells("Column_Nazwa").Value & "").replace("'", "''") & "',"
             ' A missing or blank quantity is written as 0 rather than an empty literal.
             If IsNothing(bTWR_GV_RowRef.Cells("Column_Wymagane").Value) Then
                 bSQL1 &= "0,"
@@ -62,8 +60,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             Else
                 bSQL1 &= "" & SqlLiczba(bTWR_GV_RowRef.Cells("Column_Wymagane").Value) & ","
             End If
-            Dim bKom10 As String = (bTWR_GV_RowRef.Cells("Column_JM").Value & "").replace("'", "''")
-            bSQL1 &= "'" & bKom10 & "',"
+            bSQL1 &= "'" & (bTWR_GV_RowRef.Cells("Column_JM").Value & "").replace("'", "''") & "',"
             If IsNothing(bTWR_GV_RowRef.Cells("Column_Dostepne").Value) Then
                 bSQL1 &= "0,"
             ElseIf bTWR_GV_RowRef.Cells("Column_Dostepne").Value.ToString.Trim = "" Then
@@ -71,15 +68,11 @@ Partial Public Class JK_Formant_DGV_TreeView
             Else
                 bSQL1 &= "" & SqlLiczba(bTWR_GV_RowRef.Cells("Column_Dostepne").Value) & ","
             End If
-            Dim bKom11 As String = (bTWR_GV_RowRef.Cells("Column_Uwagi").Value & "").replace("'", "''")
-            Dim bKom12 As String = (bTWR_GV_RowRef.Cells("Column_Status").Value & "").replace("'", "''")
-            Dim bKom13 As String = (bTWR_GV_RowRef.Cells("Column_Atrybut").Value & "").replace("'", "''")
-            bSQL1 &= "null,'" & bKom11 & "','" & bKom12 & "','" & bKom13 & "'"
+            bSQL1 &= "null,'" & (bTWR_GV_RowRef.Cells("Column_Uwagi").Value & "").replace("'", "''") & "','" & (bTWR_GV_RowRef.Cells("Column_Status").Value & "").replace("'", "''") & "','" & (bTWR_GV_RowRef.Cells("Column_Atrybut").Value & "").replace("'", "''") & "'"
             ' The key cell must hold an integer, and a tree node named with that key must exist.
             ' Otherwise CInt or the (0) index throws.
             Dim bNodeKey As Integer = CInt(bTWR_GV_RowRef.Cells(TV_Col_Key_Index).Value)
-            Dim bTVfind1 As Object = TV.Nodes.Find(CStr(bNodeKey), True)
-            Dim bNodeTag1 As NodeTag = bTVfind1(0).tag
+            Dim bNodeTag1 As NodeTag = TV.Nodes.Find(CStr(bNodeKey), True)(0).Tag
             ' Appends " Wydr" to the existing status. When the update returns 0, a status row with
             ' just "Wydr" and the node's transaction id is inserted instead.
             If Tabela_WykonajPolecenie("update dbo.JK_DRADETRO_Kompletacja set JK_DRADETRO_Kompletacja_StatusKody = JK_DRADETRO_Kompletacja_StatusKody + N' Wydr' where JK_DRADETRO_Kompletacja_KEY_Int = " & bNodeKey, False, 0) = 0 Then
@@ -109,9 +102,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                     End If
                     bSQL1 &= bTWR_NodeTag._DGV_RowIndex & ","
                     bSQL1 &= bPOZ_NodeTag._DGV_RowIndex & ","
-                    Dim bKom197 As String = (bPOZ_GV_RowRef.Cells("Column_Kod").Value & "").replace("'", "''")
-                    Dim bKom198 As String = (bPOZ_GV_RowRef.Cells("Column_Nazwa").Value & "").replace("'", "''")
-                    bSQL1 &= "'" & bKom197 & "','" & bKom198 & "',"
+                    bSQL1 &= "'" & (bPOZ_GV_RowRef.Cells("Column_Kod").Value & "").replace("'", "''") & "','" & (bPOZ_GV_RowRef.Cells("Column_Nazwa").Value & "").replace("'", "''") & "',"
                     If IsNothing(bPOZ_GV_RowRef.Cells("Column_Wymagane").Value) Then
                         bSQL1 &= "0,"
                     ElseIf bPOZ_GV_RowRef.Cells("Column_Wymagane").Value.ToString.Trim = "" Then
@@ -119,8 +110,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                     Else
                         bSQL1 &= "" & SqlLiczba(bPOZ_GV_RowRef.Cells("Column_Wymagane").Value) & ","
                     End If
-                    Dim bKom199 As String = (bPOZ_GV_RowRef.Cells("Column_JM").Value & "").replace("'", "''")
-                    bSQL1 &= "'" & bKom199 & "',"
+                    bSQL1 &= "'" & (bPOZ_GV_RowRef.Cells("Column_JM").Value & "").replace("'", "''") & "',"
                     If IsNothing(bPOZ_GV_RowRef.Cells("Column_Dostepne").Value) Then
                         bSQL1 &= "0,"
                     ElseIf bPOZ_GV_RowRef.Cells("Column_Dostepne").Value.ToString.Trim = "" Then
@@ -128,13 +118,9 @@ Partial Public Class JK_Formant_DGV_TreeView
                     Else
                         bSQL1 &= "" & SqlLiczba(bPOZ_GV_RowRef.Cells("Column_Dostepne").Value) & ","
                     End If
-                    Dim bKom200 As String = (bPOZ_GV_RowRef.Cells("Column_Uwagi").Value & "").replace("'", "''")
-                    Dim bKom201 As String = (bPOZ_GV_RowRef.Cells("Column_Status").Value & "").replace("'", "''")
-                    Dim bKom202 As String = (bPOZ_GV_RowRef.Cells("Column_Atrybut").Value & "").replace("'", "''")
-                    bSQL1 &= "null,'" & bKom200 & "','" & bKom201 & "','" & bKom202 & "'"
+                    bSQL1 &= "null,'" & (bPOZ_GV_RowRef.Cells("Column_Uwagi").Value & "").replace("'", "''") & "','" & (bPOZ_GV_RowRef.Cells("Column_Status").Value & "").replace("'", "''") & "','" & (bPOZ_GV_RowRef.Cells("Column_Atrybut").Value & "").replace("'", "''") & "'"
                     Dim bPOZ_NodeKey As Integer = CInt(bPOZ_GV_RowRef.Cells(TV_Col_Key_Index).Value)
-                    Dim bPOZ_TVfind1 As Object = TV.Nodes.Find(CStr(bPOZ_NodeKey), True)
-                    Dim bPOZ_NodeTag1 As NodeTag = bPOZ_TVfind1(0).tag
+                    Dim bPOZ_NodeTag1 As NodeTag = TV.Nodes.Find(CStr(bPOZ_NodeKey), True)(0).Tag
                     If Tabela_WykonajPolecenie("update dbo.JK_DRADETRO_Kompletacja set JK_DRADETRO_Kompletacja_StatusKody = JK_DRADETRO_Kompletacja_StatusKody + N' Wydr' where JK_DRADETRO_Kompletacja_KEY_Int = " & bPOZ_NodeKey, False, 0) = 0 Then
                         Tabela_Insert("dbo.JK_DRADETRO_Kompletacja", "JK_DRADETRO_Kompletacja_KEY, JK_DRADETRO_Kompletacja_StatusKody, JK_DRADETRO_Kompletacja_KEY_Int, JK_DRADETRO_Kompletacja_TrnId", "'" & bPOZ_GV_RowRef.Cells(TV_Col_Key_Index).Value & "', 'Wydr', " & bPOZ_NodeKey & "," & bPOZ_NodeTag1._Top_TrnID, "JK_DRADETRO_Kompletacja_ID", "JK_DRADETRO_Kompletacja_ID", False, 0)
                     End If
