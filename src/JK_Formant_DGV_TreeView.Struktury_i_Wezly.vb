@@ -202,8 +202,6 @@ Partial Public Class JK_Formant_DGV_TreeView
 
         Dim Dodaj_Atrybut As Boolean = True
 
-        Dim Zmienna_Cell_Value_Pair As New _Ustaw_Cell_Value_Pair_Class
-
         For Each myPdRT3 In PdRT3_View
 
             Dodaj_Wezel = True
@@ -303,19 +301,16 @@ Partial Public Class JK_Formant_DGV_TreeView
 
     Private Sub DodajRow0(ByRef pNode As TreeNode)
 
-        Dim NT0 As New JK_Formant_DGV_TreeView.NodeTag
         Dim NT1 As New JK_Formant_DGV_TreeView.NodeTag
 
         Dim NR1 As New System.Windows.Forms.DataGridViewRow
-        Dim DRV0 As DataRowView
 
         ' Only root rows start visible; deeper levels stay hidden until expanded.
         If pNode.Level > 0 Then NR1.Visible = False
 
         NR1.CreateCells(DGV)
 
-        Dim Tag1 = pNode.Tag
-        NT1 = Tag1
+        NT1 = pNode.Tag
 
         With NR1.Cells(TV_Col_Tree_Index)
             Dim _Status As New _TreeStatus
@@ -333,12 +328,6 @@ Partial Public Class JK_Formant_DGV_TreeView
         NR1.Cells(TV_Col_Key_Index).Value = pNode.Name
         NR1.Cells(TV_Col_Key_Index_CRC).Value = NT1._Key_CRC
 
-        DRV0 = NT1._DataRowView
-
-        Dim _DRV0 As String = ""
-        Dim _MNodeN As String = ""
-
-        Dim RowsA As Integer
         Dim MColls As Integer
 
         ' Columns whose DataPropertyName is missing from the node's table, and a photo cell without a photo, are left empty.
@@ -355,7 +344,7 @@ Partial Public Class JK_Formant_DGV_TreeView
         NR1.Height = ImageSize + 4 'Zabrak odstępu między wierszami.
         NR1.MinimumHeight = ImageSize + 4 'Zabrak odstępu między wierszami.
 
-        RowsA = DGV.Rows.Add(NR1)
+        DGV.Rows.Add(NR1)
 
         pNode.Tag = NT1
     End Sub

@@ -22,8 +22,6 @@ Partial Public Class JK_Formant_DGV_TreeView
         Dim pCzas_wypelnienia As Long = Now.Ticks
         Dim pCzas_całkowity As Long = Now.Ticks
 
-        Dim pUstaw_Cell_Value_Pair As _Ustaw_Cell_Value_Pair_Class
-
         Dim i As Integer
 
         Form1.TS_ProgressBar.Visible = True
@@ -50,7 +48,6 @@ Partial Public Class JK_Formant_DGV_TreeView
         Dim pTab_1 As DataTable
         Dim pTab_1_View As DataView
         Dim pStatus As Object
-        Dim pUstaw_Cell_Value_Pair_Rec As _Ustaw_Cell_Value_Pair_Class
 
         Dim j As Integer
         Dim pNode As TreeNode
@@ -64,8 +61,6 @@ Partial Public Class JK_Formant_DGV_TreeView
         '------
         Dim pDGV_Col As DataGridViewColumn
         Dim pNodeTag_0 As NodeTag
-
-        Dim pDataGridViewComboBoxCell_1 As DataGridViewComboBoxCell
 
 
         If Form1.CheckBox_Ukryj_Dok_bez_poz_do_kompletacji.Checked = False Then pSufixx = ""
@@ -144,7 +139,6 @@ Partial Public Class JK_Formant_DGV_TreeView
         Form1.TSL_Status.Text = "start wypełniania danych..."
 
         pCzas_wypelnienia = Now.Ticks
-        pUstaw_Cell_Value_Pair = New _Ustaw_Cell_Value_Pair_Class
         Form_Status_Dodaj_Opis_Debug(" pTab_1_View (pozycji do przerobienia: " & pTab_1_View.Count & ") ")
         i = 0
         For Each pView_Row In pTab_1_View
@@ -173,7 +167,6 @@ Partial Public Class JK_Formant_DGV_TreeView
 
             pCzas_wypelnienia = Now.Ticks
             pNode = New TreeNode
-            pUstaw_Cell_Value_Pair_Rec = New _Ustaw_Cell_Value_Pair_Class
 
             pJ_Row = 0
             For Each v_Reci_Row In V_Reci
@@ -258,7 +251,6 @@ Partial Public Class JK_Formant_DGV_TreeView
 
         TV.EndUpdate()
         DataList = New ArrayList
-        pComboBoxCell = New DataGridViewComboBoxCell
         For j = 0 To DGV.RowCount - 1
             For Each pDGV_Col In DGV.Columns
                 If pDGV_Col.CellType.Name = "DataGridViewComboBoxCell" Then
@@ -277,13 +269,12 @@ Partial Public Class JK_Formant_DGV_TreeView
                         Case Else
                             oo()
                     End Select
-                    pDataGridViewComboBoxCell_1 = New DataGridViewComboBoxCell
-                    pDataGridViewComboBoxCell_1.DataSource = DataList
-                    pDataGridViewComboBoxCell_1.Value = pStatus
-                    pDataGridViewComboBoxCell_1.FlatStyle = FlatStyle.Flat
-                    pDataGridViewComboBoxCell_1.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
-                    pDataGridViewComboBoxCell_1.DropDownWidth = DGV.Columns(pDGV_Col.Index).Width * 2
-                    pComboBoxCell = pDataGridViewComboBoxCell_1
+                    pComboBoxCell = New DataGridViewComboBoxCell
+                    pComboBoxCell.DataSource = DataList
+                    pComboBoxCell.Value = pStatus
+                    pComboBoxCell.FlatStyle = FlatStyle.Flat
+                    pComboBoxCell.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
+                    pComboBoxCell.DropDownWidth = DGV.Columns(pDGV_Col.Index).Width * 2
                     DGV.Rows.Item(j).Cells.Item(pDGV_Col.Index) = pComboBoxCell
                     ' Mono inserts the new cell instead of replacing the old one, which is then the next cell.
                     If DGV.Rows.Item(j).Cells.Count > DGV.Columns.Count Then CType(DGV.Rows.Item(j).Cells, IList).RemoveAt(pDGV_Col.Index + 1)
