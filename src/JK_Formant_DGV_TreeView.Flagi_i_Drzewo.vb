@@ -205,33 +205,27 @@ Partial Public Class JK_Formant_DGV_TreeView
                 (Old_Flaga = Flaga.ZIELONA_NIEBIESKA_3)) And (_Flaga = Flaga.CZERWONA_2) Then
 
             _Node.ImageIndex = _Flaga
-            _Node.ImageIndex = _Flaga
             _Node.SelectedImageIndex = _Flaga
 
         ElseIf ((Old_Flaga = Flaga.PUSTA) Or (Old_Flaga = Flaga.ZIELONA_0)) And (_Flaga = Flaga.NIEBIESKA_1) Then
 
-            _Node.ImageIndex = _Flaga
             _Node.ImageIndex = _Flaga
             _Node.SelectedImageIndex = _Flaga
 
         ElseIf ((Old_Flaga = Flaga.PUSTA) Or (Old_Flaga = Flaga.ZIELONA_0)) And (_Flaga = Flaga.ZIELONA_CZERWONA_4) Then
 
             _Node.ImageIndex = _Flaga
-            _Node.ImageIndex = _Flaga
             _Node.SelectedImageIndex = _Flaga
 
         ElseIf (Old_Flaga = Flaga.PUSTA) And (_Flaga = Flaga.ZIELONA_0) Then
-            _Node.ImageIndex = _Flaga
             _Node.ImageIndex = _Flaga
             _Node.SelectedImageIndex = _Flaga
 
         ElseIf ((Old_Flaga = Flaga.PUSTA) Or (Old_Flaga = Flaga.ZIELONA_0) Or (Old_Flaga = Flaga.NIEBIESKA_1)) And (_Flaga = Flaga.ZIELONA_NIEBIESKA_3) Then
             _Node.ImageIndex = _Flaga
-            _Node.ImageIndex = _Flaga
             _Node.SelectedImageIndex = _Flaga
 
         ElseIf (_Flaga = Flaga.AtrybutTowaru) Or (_Flaga = Flaga.AtrybutDokumentu) Then
-            _Node.ImageIndex = _Flaga
             _Node.ImageIndex = _Flaga
             _Node.SelectedImageIndex = _Flaga
         Else : JK_Bibliotekax_4.Module_JK_Funkcje.oo()

@@ -167,7 +167,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                             Else
                                 ' In filtering mode the checkbox sits one icon width from the cell
                                 ' edge, with no indent.
-                                rectDaneCB.X += +ImageSize
+                                rectDaneCB.X += ImageSize
                             End If
                             rectDaneCB.Width = ImageSize
                             rectDaneCB.Height = ImageSize
@@ -195,7 +195,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                     If _czy_Tryb_Filtrowania = False Then
                         rectWypelnienie.X += Szerokosc_Ikon_w_Nodzie + TV_Node.Level * ImageSize
                     Else
-                        rectWypelnienie.X += 0 + Szerokosc_Ikon_w_Nodzie
+                        rectWypelnienie.X += Szerokosc_Ikon_w_Nodzie
                     End If
                     rectWypelnienie.Height += -1
                     ' The width shrinks by the offset added to X plus 1 px. For example, a 200 px
@@ -211,12 +211,10 @@ Partial Public Class JK_Formant_DGV_TreeView
                         _Back_Fil.Dispose()
                     End If
 
-                    ' 0 & 4 is string concatenation giving "04". That converts to 4, which is
-                    ' TextFormatFlags.VerticalCenter.
                     Dim _Kolorowanie As Kolorowanie_Cell_Class = Kolorowanie_Cell(e, New Kolorowanie_Cell_Class With {._Font = e.CellStyle.Font,
                     ._ForeColor = e.CellStyle.ForeColor,
                     ._BackColor = Bck_Color,
-                    ._TextFormatFlags = CType(0 & 4, WinForms.TextFormatFlags)})
+                    ._TextFormatFlags = WinForms.TextFormatFlags.VerticalCenter})
 
                     ' Concatenating with "" turns Nothing or DBNull into an empty string before it
                     ' is drawn.
@@ -239,7 +237,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                 Dim _Kolorowanie As Kolorowanie_Cell_Class = Kolorowanie_Cell(e, New Kolorowanie_Cell_Class With {._Font = e.CellStyle.Font,
                    ._ForeColor = e.CellStyle.ForeColor,
                    ._BackColor = Bck_Color,
-                   ._TextFormatFlags = CType(0 & 4, WinForms.TextFormatFlags)})
+                   ._TextFormatFlags = WinForms.TextFormatFlags.VerticalCenter})
 
                 ' Other columns pass the adjusted style back to the grid's own content painting,
                 ' so the red colour and bold font apply there too.
@@ -282,7 +280,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                     ' In filtering mode the first header cell shows a warning in red. The content
                     ' painted afterwards is drawn over it.
                     WinForms.TextRenderer.DrawText(e.Graphics, "Tryb filtrowania!", _Font,
-                    rect, Color.Red, Color.Transparent, CType(0 & 4, WinForms.TextFormatFlags))
+                    rect, Color.Red, Color.Transparent, WinForms.TextFormatFlags.VerticalCenter)
                     _Font.Dispose()
 
                 End If
@@ -310,7 +308,7 @@ Partial Public Class JK_Formant_DGV_TreeView
                         _Kolorowanie_Cell._ForeColor = Color.Red
                     End If
                 End If
-                _Kolorowanie_Cell._TextFormatFlags = CType(0 & 4, WinForms.TextFormatFlags)
+                _Kolorowanie_Cell._TextFormatFlags = WinForms.TextFormatFlags.VerticalCenter
 
             Case "Column_Dostepne"
                 If IsNothing(DGV.Rows(e.RowIndex).Cells("Column_Wymagane").Value) = False And IsNothing(DGV.Rows(e.RowIndex).Cells("Column_Dostepne").Value) = False Then

@@ -37,8 +37,7 @@ Partial Public Class JK_Formant_DGV_TreeView
             DGV.InvalidateColumn(TV_Col_Tree_Index)
             ResizeRows(-1)
 
-            ' -1 converts to True, so this turns painting back on.
-            SendMessage(DGV.Handle, WM_SETREDRAW, -1, 0)
+            SendMessage(DGV.Handle, WM_SETREDRAW, True, 0)
             DGV.Refresh()
 
             If Obsluga_Czytnikiem_Kodow Then

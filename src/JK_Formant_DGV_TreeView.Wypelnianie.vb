@@ -233,7 +233,7 @@ Partial Public Class JK_Formant_DGV_TreeView
         If Form1.CheckBox_PokazBezDostepnychSkladnikow.Checked = False Then
             SendMessage(DGV.Handle, WM_SETREDRAW, False, 0)
             For t_Node As Integer = TV.Nodes.Count - 1 To 0 Step -1
-                If Form1.CheckBox_PokazBezDostepnychSkladnikow.Checked = False And TV.Nodes.Item(t_Node).ImageIndex = 2 Then
+                If Form1.CheckBox_PokazBezDostepnychSkladnikow.Checked = False And TV.Nodes.Item(t_Node).ImageIndex = Flaga.CZERWONA_2 Then
                     RemoweRows(TV.Nodes.Item(t_Node))
                     TV.Nodes.Remove(TV.Nodes.Item(t_Node))
                 End If

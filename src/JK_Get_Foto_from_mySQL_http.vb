@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.Data.Odbc
-Imports System.Config
+Imports System.Configuration
 Imports System.IO
 Imports JK_Bibliotekax_4.Module_JK_Funkcje
 Imports JK_Bibliotekax_4.Module_JK_Excel
