@@ -68,7 +68,7 @@ Partial Public Class JK_Formant_DGV_TreeView
 
 
     ''' <summary>
-    ''' Like the array above, these stay Nothing until first assigned.
+    ''' These stay Nothing until DGV_TreeView_Init reads the status lists.
     ''' </summary>
     Private pStatusy_pR1() As String
     Private pStatusy_pR2_3() As String

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 10 and 11: the requisition report and the labels, from the print button and its menu.
+''' The requisition report and the labels, from the print button and its menu.
 ''' </summary>
 Public Class TestyDruk
 

@@ -1,7 +1,7 @@
 Imports Program = JK_DRADETRO_Kompletacja
 
 ''' <summary>
-''' Jobs 3 to 9 and 12 to 15: the actions of the kitting tree as Form1 hosts it.
+''' The actions of the kitting tree as Form1 hosts it.
 ''' </summary>
 Public Class TestyDrzewo
 

@@ -1,7 +1,7 @@
 Imports Program = JK_DRADETRO_Kompletacja
 
 ''' <summary>
-''' Jobs 16 and 17: Form2 as the main window opens it, and the attribute-based recipes that use its maps.
+''' Form2 as the main window opens it, and the attribute-based recipes that use its maps.
 ''' </summary>
 Public Class TestyForm2
 

@@ -1,8 +1,8 @@
 Imports Program = JK_DRADETRO_Kompletacja
 
 ''' <summary>
-''' Jobs 18 to 20: Form3 (shown attributes), Form4 (acceptance of buffered documents) and the photo
-''' import, as the main window opens them.
+''' Form3 (shown attributes), Form4 (acceptance of buffered documents) and the photo import, as the
+''' main window opens them.
 ''' </summary>
 Public Class TestyFormy
 

@@ -1,8 +1,7 @@
 Imports Program = JK_DRADETRO_Kompletacja
 
 ''' <summary>
-''' Jobs 1 and 2: the start fills the kitting tree; a refresh reads what changed. Then the rules the
-''' fill rests on.
+''' The start fills the kitting tree; a refresh reads what changed. Then the rules the fill rests on.
 ''' </summary>
 Public Class TestyStart
 
