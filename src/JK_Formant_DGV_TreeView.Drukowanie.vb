@@ -14,7 +14,6 @@ Partial Public Class JK_Formant_DGV_TreeView
         Tag.ClearParam()
 
         Dim Where As String
-        Dim Licznik As Integer = 0
 
         Where = Tag.SelectionFormula
 
@@ -297,7 +296,7 @@ Partial Public Class JK_Formant_DGV_TreeView
 
 
                 ' Output is read only after the last start of the process.
-                Dim Wynik2 As String = pp.StandardOutput.ReadToEnd()
+                pp.StandardOutput.ReadToEnd()
 
             Catch ex As Exception
                 JK_LastCharf()
